@@ -1,0 +1,5 @@
+Imports System.Windows.Forms
+
+Partial Public Class Form_Wait
+
+End Class
