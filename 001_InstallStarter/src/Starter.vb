@@ -233,7 +233,7 @@ Public Class Utils
 			inb = File.OpenRead(packFilename)
 			filename = unpackTo + Path.GetFileNameWithoutExtension(packFilename)
 			oneFile = File.Create(filename)
-			ICSharpCode.SharpZipLib.BZip2.BZip2.Decompress(inb, oneFile)
+			ICSharpCode.SharpZipLib.BZip2.BZip2.Decompress(inb, oneFile, False)
 			oneFile.Flush()
 		Catch
 		Finally
