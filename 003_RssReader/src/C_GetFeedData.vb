@@ -100,7 +100,7 @@ Public Class C_GetFeedData
                     ' Cutting "rdf:" or "rss:" to three letters gives the prefix bound to the
                     ' channel namespace ns. For RSS 1.0, "rdf:channel" and "rdf:item" therefore
                     ' mean elements in the channel namespace, not the RDF syntax one.
-                    nsMgr.AddNamespace(strPrefix.Substring(0, 3), ns)   'if you add the defauk cahnnel nameSprace as empty I get the error: Namespace prefix '' cannot be defined, because it is reserved for system use.
+                    nsMgr.AddNamespace(strPrefix.Substring(0, 3), ns)   'if you add the defauk cahnnel nameSprace as empty I get the exception: Namespace prefix '' cannot be defined, because it is reserved for system use.
                     nsMgr.AddNamespace("dc", "http://purl.org/dc/elements/1.1/")
                     nsMgr.AddNamespace("content", "http://purl.org/rss/1.0/modules/content/")
 
@@ -525,7 +525,7 @@ Public Class C_GetFeedData
             If Me.m_nDateFilterMin = 0 Then strTimeperiod = "all " Else If Me.m_nDateFilterMin = 1 Then strTimeperiod = "today " Else If Me.m_nDateFilterMin = 60 Then strTimeperiod = "last hour " Else If Me.m_nDateFilterMin < 60 Then strTimeperiod = "last " & CStr(Me.m_nDateFilterMin) & " minutes " Else strTimeperiod = "last " & CStr(Me.m_nDateFilterMin / 60) & " hours "
 
             nTimeComparer = Me.m_nDateFilterMin
-            If nTimeComparer = 0 Then nTimeComparer = CInt(DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Day(Now)), Now()))
+            If nTimeComparer = 0 Then nTimeComparer = CInt(DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now)), Now()))
             If strKeyWoordFilter.Length > 0 Then strKeywordText = " with keyword " + strKeyWoordFilter Else strKeywordText = ""
 
             If intTypeFilter > 0 Then

@@ -276,20 +276,20 @@ Public Class C_WebCommunication
            Dim e As Exception
            Try
                Dim myWebProxyAuto As System.Net.IWebProxy
-               If Common.C_RegistryEdit1.F_GetBooleanOption("Proxy", False) Then
+               If Common.C_RegistryEdit1.getBooleanOption("Proxy", False) Then
                    'Dec 2008
                    'Option to preset autodetection
-                   If Common.C_RegistryEdit1.F_GetBooleanOption("ProxyAuto", Form_Options.DEFAULT_PROXYAUTO) Then
+                   If Common.C_RegistryEdit1.getBooleanOption("ProxyAuto", Form_Options.DEFAULT_PROXYAUTO) Then
                        myWebProxyAuto = Net.WebRequest.DefaultWebProxy.GetProxy(New Uri(strURL))
                    Else
-                       Dim myWebProxy As New System.Net.WebProxy(Common.C_RegistryEdit1.F_GetStringOption("ProxyAddress", ""), Common.C_RegistryEdit1.F_GetIntOption("ProxyPort", Form_Options.DEFAULT_PROXYPORT))
+                       Dim myWebProxy As New System.Net.WebProxy(Common.C_RegistryEdit1.getStringOption("ProxyAddress", ""), Common.C_RegistryEdit1.getIntOption("ProxyPort", Form_Options.DEFAULT_PROXYPORT))
 
-                       If Common.C_RegistryEdit1.F_GetBooleanOption("ProxyAuthentication", False) AndAlso Common.C_RegistryEdit1.F_GetStringOption("ProxyUser", "").Length > 0 Then
-                           Dim strLogin As String = Common.C_RegistryEdit1.F_GetStringOption("ProxyUser", "")
-                           Dim strPassword As String = Common.C_Crypto1.F_Decrypt(Common.C_RegistryEdit1.F_GetStringOption("ProxyPassword", ""))
+                       If Common.C_RegistryEdit1.getBooleanOption("ProxyAuthentication", False) AndAlso Common.C_RegistryEdit1.getStringOption("ProxyUser", "").Length > 0 Then
+                           Dim strLogin As String = Common.C_RegistryEdit1.getStringOption("ProxyUser", "")
+                           Dim strPassword As String = Common.C_Crypto1.F_Decrypt(Common.C_RegistryEdit1.getStringOption("ProxyPassword", ""))
                            myWebProxy.Credentials = New Net.NetworkCredential(strLogin, strPassword)
                        End If
-                       If Common.C_RegistryEdit1.F_GetBooleanOption("ProxyLocal", False) Then myWebProxy.BypassProxyOnLocal = True
+                       If Common.C_RegistryEdit1.getBooleanOption("ProxyLocal", False) Then myWebProxy.BypassProxyOnLocal = True
                        myWebRequest.Proxy = myWebProxy
                    End If
                    myWebRequest.Headers.Add("Cache-Control", "no-cache")

@@ -191,6 +191,26 @@ Public Class Form_AddFeed
     Private m_delegateOnStart As Object = New Common.StartEventHandler(AddressOf ProgressBar_Start)
     Private m_delegateOnFinish As Object = New Common.FinishEventHandler(AddressOf ProgressBar_Finish)
 
+    ''' <summary>
+    ''' The first press checks the address on m_thread; S_GetFeed shows the result and, when the feed
+    ''' is found, sets the text "&amp;Next " with a trailing space. That press ends the dialog with the
+    ''' found Feed and the title as edited.
+    ''' </summary>
+    Private Sub Button_Next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Me.Button_Next.Text = "&Next " AndAlso Not Me.Feed Is Nothing Then
+            Me.Feed.m_strTitle = Me.TextBox_URL.Text
+            Me.DialogResult = DialogResult.OK
+            Me.Close()
+        Else
+            strURLold = Me.TextBox_URL.Text
+            Me.Button_Back.Visible = True
+            Me.ProgressBar_Start()
+            m_load = New Load_Thread(Me, Me.TextBox_URL.Text, Me.CheckBox_UseAuthentication.Checked, Me.TextBox_FeedUserName.Text, Me.TextBox_FeedPassword.Text)
+            m_thread = New Thread(AddressOf m_load.Run)
+            m_thread.Start()
+        End If
+    End Sub
+
     Private Sub Button_Back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Back.Click
         Me.Feed = Nothing
 

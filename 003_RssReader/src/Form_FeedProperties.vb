@@ -45,6 +45,21 @@ Public Class Form_FeedProperties
 
     Public m_nShow As Int32 = -1
 
+    ''' <summary>
+    ''' Fills the controls from the fields the caller set before ShowDialog, then starts the logo
+    ''' check on m_tw2.
+    ''' </summary>
+    Private Sub ChanProperties_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        loadUpdateCombo(feedUpdate)
+        loadPeriod()
+        loadShow()
+        ChkActive.Checked = m_bActive
+        chckAutoUpdateTitle.Checked = m_bAutoUpdateTitle
+        format.Text = m_strFormat
+        Lastupdate.Text = feedLastUpdate
+        m_tw2.Start()
+    End Sub
+
     Private Sub loadUpdateCombo(ByVal nVal As Int32)
         Dim ii As Int32
 

@@ -341,7 +341,7 @@ Partial Public Class Form_Main
 
 #End Region
 
-    Private Sub MenuItem_MF_GetNewHeadlines_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_GetAllNewHeadlines.Click
+    Private Sub MenuItem_MF_GetNewHeadlines_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_GetAllNewHeadlines.Click, MenuItem_S_GetAllNewHeadlines.Click
         S_Headlines_BackgroundCheckForNewHeadlines(False, Nothing)
     End Sub
 
@@ -457,7 +457,7 @@ Partial Public Class Form_Main
         Form.Show()
     End Sub
 
-    Private Sub MenuItem_MF_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_Print.Click
+    Private Sub MenuItem_MF_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_Print.Click, MenuItem_H_Print.Click
         AxWebBrowser_Preview.Document.parentWindow.execScript("window.print();", "JScript")
     End Sub
 
@@ -465,7 +465,7 @@ Partial Public Class Form_Main
         Call S_System_MinimizeToSystemTray(True)
     End Sub
 
-    Private Sub MenuItem_MF_Exit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_Exit.Click
+    Private Sub MenuItem_MF_Exit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_Exit.Click, MenuItem_S_Exit.Click
         S_System_ShutDown()
     End Sub
 

@@ -4,7 +4,7 @@ Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
 
 #Region " Menu Top"
-    Private Sub MenuItem_MT_Options_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_MT_Options.Click
+    Private Sub MenuItem_MT_Options_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_MT_Options.Click, MenuItem_Options.Click
         ' The current style settings are copied here so that, after the dialog closes, only the
         ' views whose settings changed are rebuilt or refreshed.
         Dim varFontGroupsAndFeeds, varFontBgColorGroupsAndFeeds, varFontColorGroupsRead, varFontColorGroupsUnread, varFontBgColorGroupsAndFeedsUnfocused, _
@@ -221,6 +221,18 @@ Partial Public Class Form_Main
 #End Region
 
 #Region " Feed Menu"
+    Private Sub MenuItem_F_GetNewFeedHeadlines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_F_GetNewFeedHeadlines.Click
+        ' One check at a time. The worker enables these items again when it ends.
+        If Not m_tw2.IsAlive Then
+            ToolBarButton_GetAllNewHeadlines.Enabled = False
+            MenuItem_F_GetNewFeedHeadlines.Enabled = False
+            MenuItem_S_GetAllNewHeadlines.Enabled = False
+            m_run2 = New C_BackgroundCheckForNewFeedHeadlinesThread(Me)
+            m_tw2 = New System.Threading.Thread(AddressOf m_run2.run)
+            m_tw2.Start()
+        End If
+    End Sub
+
     Private Sub MenuItem_F_MarkAllAsRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_F_MarkAllAsRead.Click
         MenuItem_ME_MarkAllAsRead.PerformClick()
     End Sub
@@ -302,9 +314,12 @@ Partial Public Class Form_Main
                 If boolFeedDeleted Then
                     If strFeedURL IsNot Nothing Then
                         TreeView_Feeds.BeginUpdate()
-                        ' Removing the selected node makes the tree pick a new selection, which is
-                        ' read further down.
-                        TreeView_Feeds.Nodes.Remove(TreeView_Feeds.SelectedNode)
+                        ' The next node, else the previous one, else the parent, is selected before
+                        ' the node removes itself (Mono keeps a removed node selected, and its
+                        ' Nodes.Remove takes only the collection's own nodes); it is read further down.
+                        Dim nodeDeleted As TreeNode = TreeView_Feeds.SelectedNode
+                        TreeView_Feeds.SelectedNode = If(nodeDeleted.NextNode, If(nodeDeleted.PrevNode, nodeDeleted.Parent))
+                        nodeDeleted.Remove()
                         TreeView_Feeds.EndUpdate()
                     End If
                     S_Feeds_DoFeedExist(Nothing)
@@ -641,6 +656,29 @@ Partial Public Class Form_Main
 
             Next
         End If
+    End Sub
+
+    Private Sub MenuItem_H_EmailToFriend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_H_EmailToFriend.Click
+        Dim feed As C_GetFeedData = F_Feeds_GetSelectedFeed()
+        Dim headline As C_Headline
+        If TypeOf (feed) Is C_GetFeedGroupData Or ListView_Headlines.SelectedItems.Count = 0 Then
+        Else
+            ' A mail with the first selected headline's title as subject and its link as body.
+            headline = feed.F_GetHeadline(ListView_Headlines.SelectedItems(0).SubItems(7).Text)
+            If headline IsNot Nothing Then
+                S_System_OpenInBrowser("mailto:?subject=" & Uri.EscapeDataString(ListView_Headlines.SelectedItems(0).SubItems(2).Text) & "&body=" & Uri.EscapeDataString(headline.m_strURL))
+            End If
+        End If
+    End Sub
+
+    Private Sub MenuItem_H_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_H_Delete.Click
+        S_Headlines_Delete()
+    End Sub
+
+    Private Sub MenuItem_H_Options_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_H_Options.Click
+        ' Opens the Options dialog on the headline fonts.
+        boolEditHeadlines = True
+        MenuItem_MT_Options.PerformClick()
     End Sub
 
 #End Region

@@ -184,6 +184,45 @@ Partial Public Class Form_Main
         End If
     End Sub
 
+    '' Take the new name that S_Feeds_RenameFeed asked for
+    Private Sub TreeView_Feeds_AfterLabelEdit(ByVal sender As System.Object, _
+                                              ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) _
+                                Handles TreeView_Feeds.AfterLabelEdit
+        TreeView_Feeds.LabelEdit = False
+
+        ' The node's text is set here, with the unread count, so the label itself is not taken.
+        e.CancelEdit = True
+        Dim curFeedData As C_GetFeedData = F_Feeds_GetFeed(e.Node.Tag)
+
+        If (e.Label Is Nothing OrElse e.Label.Trim().Length = 0 OrElse curFeedData Is Nothing) Then
+            e.Node.Text = strNodeOld
+        Else
+            e.Node.Text = Replace(strNodeOld, curFeedData.m_strTitle, e.Label)
+
+            '' A group is keyed by its title
+            If (TypeOf (curFeedData) Is C_GetFeedGroupData) Then
+                curFeedData.F_DelFiles()
+                curFeedData.m_strTitle = e.Label
+                C_FeedEdit1.F_ChangeFeedURL(CType(e.Node.Tag, String), curFeedData.F_GetFeedURL())
+                If (C_RegistryEdit1.F_IsExpanded(CType(e.Node.Tag, String))) Then
+                    C_RegistryEdit1.S_DelExpanded(CType(e.Node.Tag, String))
+                    C_RegistryEdit1.S_AddExpanded(curFeedData.F_GetFeedURL())
+                End If
+                e.Node.Tag = curFeedData.F_GetFeedURL()
+                m_strSelected = curFeedData.F_GetFeedURL()
+                C_RegistryEdit1.S_AddKeyValue("Selected", m_strSelected)
+                C_RegistryEdit1.S_SaveKeys()
+            Else
+                curFeedData.m_strTitle = e.Label
+            End If
+
+            S_Headlines_UpdateLabel(curFeedData)
+
+            boolSaveFeedData = False
+            Common.C_FeedEdit1.F_SaveFeedData(F_System_GetStoragePath)
+        End If
+    End Sub
+
     '' Add feed or feed group to the tree view
     Public Sub S_Feeds_LoadFeeds(ByVal Feed As C_GetFeedData, _
                                  Optional ByRef parent As TreeNode = Nothing)
@@ -298,6 +337,159 @@ Partial Public Class Form_Main
         S_Feeds_ExpandGroup()
 
         TreeView_Feeds.EndUpdate()
+    End Sub
+
+    '' Add a new group to the feeds and to the tree view, and save
+    Public Sub S_Feeds_AddGroup(ByVal strName As String)
+        Dim curGroup As New C_GetFeedGroupData(strName, "")
+
+        Common.C_FeedEdit1.F_AddFeed(curGroup)
+        S_Feeds_LoadFeeds(curGroup, Nothing)
+
+        boolSaveFeedData = False
+        Common.C_FeedEdit1.F_SaveFeedData(F_System_GetStoragePath())
+    End Sub
+
+    '' Select the node of a feed or group and show it
+    Public Sub S_Feeds_SelectFeed(ByVal Feed As C_GetFeedData, _
+                                  Optional ByVal parent As TreeNode = Nothing)
+        If (Not Feed Is Nothing) Then
+            Dim curNode As TreeNode = F_Feeds_GetTreeNode(Feed.F_GetFeedURL(), parent)
+
+            If (Not curNode Is Nothing) Then
+                TreeView_Feeds.SelectedNode = curNode
+                curNode.EnsureVisible()
+
+                S_Feeds_CheckChange(Feed)
+            End If
+        End If
+    End Sub
+
+    '' Selection changed: menus, headlines and preview of the root (Nothing), a group or a feed
+    Public Sub S_Feeds_CheckChange(ByVal Feed As C_GetFeedData)
+        '' Keep the selected node marked, as the headlines list does with m_item
+        If (Not m_node Is Nothing) Then
+            m_node.BackColor = Common.FontBgColorGroupsAndFeeds
+        End If
+        m_node = TreeView_Feeds.SelectedNode
+        If (Not m_node Is Nothing) Then
+            m_node.BackColor = Common.FontBgColorGroupsAndFeedsUnfocused
+        End If
+
+        '' Edit > Delete acts on the tree again
+        boolHeadlineSelected = False
+
+        If (Feed Is Nothing) Then
+            m_strSelected = ""
+            S_System_UpdateRootMenu()
+        ElseIf (TypeOf (Feed) Is C_GetFeedGroupData) Then
+            m_strSelected = Feed.F_GetFeedURL()
+            S_System_UpdateGroupMenu()
+        Else
+            m_strSelected = Feed.F_GetFeedURL()
+            S_System_UpdateFeedMenu()
+        End If
+
+        ' Stored before the list loads, which reads it while starting up.
+        Common.C_RegistryEdit1.S_AddKeyValue("Selected", m_strSelected)
+        Common.C_RegistryEdit1.S_SaveKeys()
+
+        S_Headlines_LoadHeadlinesList(Feed, True)
+        S_Preview_CreateHTMLFile(Feed)
+    End Sub
+
+    '' Show the unread count of a feed or group, and of its group, in the tree view
+    Public Sub S_Feeds_UpdateNumberUnreadHeadlines(ByVal Feed As C_GetFeedData)
+        If (Not Feed Is Nothing) Then
+            Dim curNode As TreeNode = F_Feeds_GetTreeNode(Feed.F_GetFeedURL(), Nothing)
+
+            If (Not curNode Is Nothing) Then
+                S_Feeds_UpdateTitle(Me, curNode, Feed)
+            End If
+        End If
+    End Sub
+
+    '' Node text "Title (unread)" and colour as S_Feeds_LoadFeeds draws them; then its group
+    Private Shared Sub S_Feeds_UpdateTitle(ByVal form As Form_Main, _
+                                           ByVal node As TreeNode, _
+                                           ByVal Feed As C_GetFeedData)
+        Dim intUnread As Integer = Feed.F_GetUnread()
+        Dim strTitle As String = Feed.m_strTitle
+
+        If (intUnread > 0) Then
+            strTitle = strTitle & " (" & CStr(intUnread) & ")"
+        End If
+
+        node.Text = strTitle
+
+        If (TypeOf (Feed) Is C_GetFeedGroupData) Then
+            If (intUnread > 0) Then
+                node.ForeColor = Common.FontColorGroupsUnread
+            Else
+                node.ForeColor = Common.FontColorGroupsRead
+            End If
+        Else
+            If (intUnread > 0) Then
+                node.ForeColor = Common.FontColorFeedsUnread
+            Else
+                node.ForeColor = Common.FontColorFeedsRead
+            End If
+        End If
+
+        '' The group counts the unread headlines of its feeds
+        If (Not node.Parent Is Nothing AndAlso Not node.Parent.Tag Is Nothing) Then
+            Dim curGroup As C_GetFeedData = F_Feeds_GetFeed(CStr(node.Parent.Tag))
+
+            If (Not curGroup Is Nothing) Then
+                S_Feeds_UpdateTitle(form, node.Parent, curGroup)
+            End If
+        End If
+    End Sub
+
+    '' Expand the root and the groups left open, and select the node shown last time
+    Private Sub S_Feeds_ExpandGroup()
+        Dim treeMyFeeds As TreeNode = TreeView_Feeds.Nodes(0)
+
+        treeMyFeeds.Expand()
+
+        For Each curNode As TreeNode In treeMyFeeds.Nodes
+            If (Common.C_RegistryEdit1.F_IsExpanded(CStr(curNode.Tag))) Then
+                curNode.Expand()
+            End If
+        Next
+
+        Dim selNode As TreeNode = _
+            F_Feeds_GetTreeNode(Common.C_RegistryEdit1.getStringOption("Selected", ""), Nothing)
+
+        If (selNode Is Nothing) Then
+            selNode = treeMyFeeds
+        End If
+
+        TreeView_Feeds.SelectedNode = selNode
+        S_Feeds_CheckChange(F_Feeds_GetSelectedFeed())
+    End Sub
+
+    '' Redraw the text and colour of every node after all were marked read or unread
+    Private Sub S_Feeds_MarkAllAsUnread(ByVal parent As TreeNode)
+        Dim curNodes As TreeNodeCollection
+
+        If (parent Is Nothing) Then
+            curNodes = TreeView_Feeds.Nodes
+        Else
+            curNodes = parent.Nodes
+        End If
+
+        For Each curNode As TreeNode In curNodes
+            If (Not curNode.Tag Is Nothing) Then
+                Dim curFeed As C_GetFeedData = F_Feeds_GetFeed(CStr(curNode.Tag))
+
+                If (Not curFeed Is Nothing) Then
+                    S_Feeds_UpdateTitle(Me, curNode, curFeed)
+                End If
+            End If
+
+            S_Feeds_MarkAllAsUnread(curNode)
+        Next
     End Sub
 
     '' Delete FeedIcon
@@ -611,6 +803,70 @@ Partial Public Class Form_Main
                             Handles ListView_Headlines.MouseUp
         ' Limits the context-menu flag to the press that set it.
         m_bCMClicked = False
+    End Sub
+
+    Private Sub TreeView_Feeds_KeyDown(ByVal sender As System.Object, _
+                                       ByVal e As System.Windows.Forms.KeyEventArgs) _
+                            Handles TreeView_Feeds.KeyDown
+        Timer_SaveFeedData.Stop()
+        Timer_SaveFeedData.Start()
+
+        boolKeyFeedsPressed = True
+        boolKeyHeadlinesPressed = False
+
+        If (e.KeyCode = Keys.Delete) Then
+            MenuItem_F_Delete.PerformClick()
+        ElseIf (e.KeyCode = Keys.F2) Then
+            S_Feeds_RenameFeed(True)
+        End If
+    End Sub
+
+    Private Sub TreeView_Feeds_KeyUp(ByVal sender As System.Object, _
+                                     ByVal e As System.Windows.Forms.KeyEventArgs) _
+                                Handles TreeView_Feeds.KeyUp
+        boolKeyFeedsPressed = True
+        boolKeyHeadlinesPressed = False
+
+        '' Selection moved with the keyboard
+        If (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down OrElse e.KeyCode = Keys.Left OrElse _
+            e.KeyCode = Keys.Right OrElse e.KeyCode = Keys.Home OrElse e.KeyCode = Keys.End OrElse _
+            e.KeyCode = Keys.PageUp OrElse e.KeyCode = Keys.PageDown) Then
+            S_Feeds_CheckChange(F_Feeds_GetSelectedFeed())
+        End If
+    End Sub
+
+    Private Sub TreeView_Feeds_MouseDown(ByVal sender As System.Object, _
+                                         ByVal e As System.Windows.Forms.MouseEventArgs) _
+                             Handles TreeView_Feeds.MouseDown
+
+        Timer_SaveFeedData.Stop()
+        Timer_SaveFeedData.Start()
+
+        ' The right button selects the node too, so the context menu acts on it.
+        Dim curNode As TreeNode = TreeView_Feeds.GetNodeAt(e.X, e.Y)
+        If (Not curNode Is Nothing) Then
+            TreeView_Feeds.SelectedNode = curNode
+            S_Feeds_CheckChange(F_Feeds_GetSelectedFeed())
+        End If
+    End Sub
+
+    '' Remember open groups for the next start (S_Feeds_ExpandGroup)
+    Private Sub TreeView_Feeds_AfterExpand(ByVal sender As System.Object, _
+                                           ByVal e As System.Windows.Forms.TreeViewEventArgs) _
+                                Handles TreeView_Feeds.AfterExpand
+        If (Not e.Node.Tag Is Nothing) Then
+            C_RegistryEdit1.S_AddExpanded(CType(e.Node.Tag, String))
+            C_RegistryEdit1.S_SaveKeys()
+        End If
+    End Sub
+
+    Private Sub TreeView_Feeds_AfterCollapse(ByVal sender As System.Object, _
+                                             ByVal e As System.Windows.Forms.TreeViewEventArgs) _
+                                Handles TreeView_Feeds.AfterCollapse
+        If (Not e.Node.Tag Is Nothing) Then
+            C_RegistryEdit1.S_DelExpanded(CType(e.Node.Tag, String))
+            C_RegistryEdit1.S_SaveKeys()
+        End If
     End Sub
 
 

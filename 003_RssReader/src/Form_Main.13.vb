@@ -207,7 +207,7 @@ Partial Public Class Form_Main
                             ' 14:30 that is 870, so only headlines from today remain.
                             nDateDiff = intDateFilterMin
                             If nDateDiff = dateFilter.WEEK Then
-                                nDateDiff = DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Day(Now)), Now)
+                                nDateDiff = DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now)), Now)
                             End If
                             If nDateDiff > dateFilter.ALL_DATES Then
                                 Try

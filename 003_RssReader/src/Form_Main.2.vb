@@ -82,6 +82,14 @@ Partial Public Class Form_Main
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' The image lists' streams can't be read here: blank images fill them to the indexes the
+        ' code uses, ImageList1 up to IMAGE_ROOT, before Form_Main_Load counts them.
+        Do While ImageList1.Images.Count <= IMAGE_ROOT
+            ImageList1.Images.Add(New Bitmap(16, 16))
+        Loop
+        Do While ImageList_Address.Images.Count < 2
+            ImageList_Address.Images.Add(New Bitmap(16, 16))
+        Loop
         Me.Text = "RssReader  " & Application.ProductVersion
     End Sub
 

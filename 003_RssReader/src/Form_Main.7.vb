@@ -137,7 +137,7 @@ Partial Public Class Form_Main
         End If
     End Sub
 
-    Public Sub NotifyIcon_SystemTray_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon_SystemTray.DoubleClick
+    Public Sub NotifyIcon_SystemTray_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon_SystemTray.DoubleClick, MenuItem_S_OpenRssReader.Click
         boolLoadHeadlines = True
         Me.Visible = True
         If Me.WindowState = FormWindowState.Minimized Then
@@ -163,6 +163,26 @@ Partial Public Class Form_Main
         ' restore.
         Timer_FlushMemory.Stop()
         Timer_FlushMemory.Start()
+    End Sub
+
+    Private Sub MenuItem_S_SoundOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_S_SoundOn.Click
+        ' Turns the sound off (2) or back on with the wave file (0), as the Options dialog saves it.
+        If intSound <> 2 Then
+            intSound = 2
+        Else
+            intSound = 0
+        End If
+        MenuItem_S_SoundOn.Checked = (intSound <> 2)
+        C_RegistryEdit1.S_AddKeyValue("Sound", intSound)
+        C_RegistryEdit1.S_SaveKeys()
+    End Sub
+
+    Private Sub MenuItem_S_ShowPopup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_S_ShowPopup.Click
+        ' ShowPopupG is set when the popup is not shown, so the check mark holds its opposite.
+        Dim boolHidePopup As Boolean = Not C_RegistryEdit1.getBooleanOption("ShowPopupG", False)
+        MenuItem_S_ShowPopup.Checked = Not boolHidePopup
+        C_RegistryEdit1.S_AddKeyValue("ShowPopupG", boolHidePopup)
+        C_RegistryEdit1.S_SaveKeys()
     End Sub
 
 

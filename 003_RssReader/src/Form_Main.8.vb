@@ -518,6 +518,32 @@ Partial Public Class Form_Main
 		S_Headlines_CheckForNewHeadlines(Me, False)
 	End Sub
 
+	'Starts the check for new headlines on m_tw, one check at a time. The worker enables the Get
+	'items and the timer again when it ends, timed from DateTimerOffset.
+	Public Sub S_Headlines_BackgroundCheckForNewHeadlines(ByVal bCheckTimer As Boolean, ByVal Feed As C_GetFeedData)
+		If Not m_tw.IsAlive Then
+			Timer_CheckForNewHeadlines.Enabled = False
+			DateTimerOffset = Now
+			ToolBarButton_GetAllNewHeadlines.Enabled = False
+			MenuItem_F_GetNewFeedHeadlines.Enabled = False
+			MenuItem_S_GetAllNewHeadlines.Enabled = False
+			boolHistory = True
+			m_run = New C_BackgroundCheckForNewHeadlinesThread(Me, bCheckTimer, Feed)
+			m_tw = New Thread(AddressOf m_run.run)
+			m_tw.Start()
+		End If
+	End Sub
+
+	'Starts the check for a new release on m_up, and the daily timer that starts the next one.
+	Public Sub S_System_StartCheckForUpgrade(ByVal bCheckRegistry As Boolean)
+		Timer_CheckForUpgradeTimer.Enabled = True
+		If Not m_up.IsAlive Then
+			m_update = New C_UpgradeThread(Me, bCheckRegistry)
+			m_up = New Thread(AddressOf m_update.run)
+			m_up.Start()
+		End If
+	End Sub
+
 	'Function that pops the new headlines popup.
 	Public Shared Sub S_System_PopupNewHeadlinesPopup(ByVal form As Form_Main)
 		If form.m_arNewHeadlines.Count > 0 Then

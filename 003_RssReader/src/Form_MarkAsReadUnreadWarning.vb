@@ -1,5 +1,8 @@
 Public Class Form_MarkAsReadUnreadWarning
 
+    ' The option that "Do not show this warning again" turns off.
+    Protected m_strOption As String = "MarkAllAsReadUnreadWarning"
+
     Public Sub New()
         MyBase.New()
 
@@ -14,7 +17,7 @@ Public Class Form_MarkAsReadUnreadWarning
     Private Sub Button_Yes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_Yes.Click
         'button 'yes' click
 
-        C_RegistryEdit1.S_AddKeyValue("MarkAllAsReadUnreadWarning", Not CheckBox_Warning.Checked)
+        C_RegistryEdit1.S_AddKeyValue(m_strOption, Not CheckBox_Warning.Checked)
         C_RegistryEdit1.S_SaveKeys()
 
         ' Set before Close so the caller gets Yes, not Cancel.
@@ -26,7 +29,7 @@ Public Class Form_MarkAsReadUnreadWarning
     Private Sub Button_No_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_No.Click
         'button 'no' click
 
-        C_RegistryEdit1.S_AddKeyValue("MarkAllAsReadUnreadWarning", Not CheckBox_Warning.Checked)
+        C_RegistryEdit1.S_AddKeyValue(m_strOption, Not CheckBox_Warning.Checked)
         C_RegistryEdit1.S_SaveKeys()
 
         DialogResult = Windows.Forms.DialogResult.No

@@ -100,13 +100,13 @@ Partial Public Class Form_Popup
         If (Not boolPinned) Then
             ' Reads the image from the images folder next to the application on each click; a
             ' missing file throws here.
-            PictureBox_Pinn.Image = Image.FromFile(Form_Main.F_System_GetApplicationPath(True) & "images\pinned.bmp")
+            PictureBox_Pinn.Image = Image.FromFile(IO.Path.Combine(Form_Main.F_System_GetApplicationPath(False), "images", "pinned.bmp"))
             boolPinned = True
             Timer_PopupTime.Enabled = False
             Label_PopupTimer.Visible = False
             intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", 60)
         Else
-            PictureBox_Pinn.Image = Image.FromFile(Form_Main.F_System_GetApplicationPath(True) & "images\unpinned.bmp")
+            PictureBox_Pinn.Image = Image.FromFile(IO.Path.Combine(Form_Main.F_System_GetApplicationPath(False), "images", "unpinned.bmp"))
             boolPinned = False
             Label_PopupTimer.Visible = True
 

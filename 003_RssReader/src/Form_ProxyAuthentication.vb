@@ -10,8 +10,8 @@ Public Class Form_ProxyAuthentication
     End Sub
 
     Private Sub Form_ProxyAuthentication_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        edtLogin.Text = Common.C_RegistryEdit1.F_GetStringOption("ProxyUser", "")
-        edtPassword.Text = Common.C_Crypto1.F_Decrypt(Common.C_RegistryEdit1.F_GetStringOption("ProxyPassword", ""))
+        edtLogin.Text = Common.C_RegistryEdit1.getStringOption("ProxyUser", "")
+        edtPassword.Text = Common.C_Crypto1.F_Decrypt(Common.C_RegistryEdit1.getStringOption("ProxyPassword", ""))
     End Sub
 
     Private Sub Button_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click

@@ -18,6 +18,10 @@ Partial Public Class Form_SelectGroup
         MyBase.New()
 
         InitializeComponent()
+        ' The image list's stream can't be read here: blank images fill it to its three indexes.
+        Do While ImageList1.Images.Count < 3
+            ImageList1.Images.Add(New Bitmap(16, 16))
+        Loop
     End Sub
 
 '  /*===========================================================================
