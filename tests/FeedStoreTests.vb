@@ -19,12 +19,6 @@ Public Class FeedStoreTests
         Return F_Feed(data, ATOM03, strURL)
     End Function
 
-    Private Shared Function F_HTMLFolder() As String
-        Dim strPath As String = Path.Combine(Application.StartupPath, "HTML")
-        Directory.CreateDirectory(strPath)
-        Return strPath
-    End Function
-
     <Fact>
     Public Sub SaveAndLoad_GiveBackFeedsGroupsHeadlinesImageAndPassword()
         Dim feed As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS20, "http://twenty.example/rss")
@@ -112,7 +106,7 @@ Public Class FeedStoreTests
 
     <Fact>
     Public Sub Overview_ListsTheHeadlinesOfEveryFeed()
-        F_HTMLFolder()
+        S_CopyProgram(Application.StartupPath, False)
         Dim store As New RssReader.C_FeedEdit
         store.F_AddFeed(F_Feed(New RssReader.C_GetFeedData, RSS20, "http://twenty.example/overview"))
         store.F_AddFeed(F_Group("Overview group", "desc of Overview group", F_Atom("http://atom.example/overview")))
@@ -126,7 +120,7 @@ Public Class FeedStoreTests
 
     <Fact>
     Public Sub DelFeed_OfAGroupRemovesItsFeedsFiles()
-        F_HTMLFolder()
+        S_CopyProgram(Application.StartupPath, False)
         Dim child1 As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS20, "http://twenty.example/deleted")
         Dim child2 As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS10, "http://ten.example/deleted")
         Dim store As New RssReader.C_FeedEdit

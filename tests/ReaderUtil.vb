@@ -17,6 +17,24 @@ Public Module ReaderUtil
         Return target.GetType().GetField(strName, ALL).GetValue(target)
     End Function
 
+    ' Copies what the build puts beside RssReader.exe (all of it, or only the folders it ships)
+    ' to strFolder. Inside the test host the program's folder (Application.StartupPath) is the
+    ' host's, which gets the shipped folders as an install has them.
+    Public Sub S_CopyProgram(ByVal strFolder As String, ByVal bWithFiles As Boolean)
+        Dim strBin As String = Path.GetDirectoryName(New Uri(GetType(ReaderUtil).Assembly.CodeBase).LocalPath)
+        If bWithFiles Then
+            For Each strFile As String In Directory.GetFiles(strBin)
+                File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)), True)
+            Next
+        End If
+        For Each strSub As String In {"HTML", "images"}
+            Directory.CreateDirectory(Path.Combine(strFolder, strSub))
+            For Each strFile As String In Directory.GetFiles(Path.Combine(strBin, strSub))
+                File.Copy(strFile, Path.Combine(strFolder, strSub, Path.GetFileName(strFile)), True)
+            Next
+        Next
+    End Sub
+
     Public Function F_StoragePath() As String
         Return CStr(GetType(RssReader.Form_Main).GetMethod("F_System_GetStoragePath", ALL).Invoke(Nothing, Nothing))
     End Function
@@ -93,6 +111,7 @@ Public Module ReaderUtil
     ' first, so that the window's Load loads the options as in a new process.
     Public Function F_ShowReader() As RssReader.Form_Main
         CType(F_Common("C_RegistryEdit1"), RssReader.C_RegistryEdit).arrayKeyData.Clear()
+        S_CopyProgram(Application.StartupPath, False)
         Dim form As New RssReader.Form_Main()
         form.Show()
         Dim limit As Date = Now.AddSeconds(20)

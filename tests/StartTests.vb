@@ -69,18 +69,9 @@ Public Class StartTests
 
     <Fact>
     Public Sub Start_ShowsMyFeedsWithTheFeedAndTheGroup_AndClosingKeepsThem()
-        ' The program's folder: this build's output, where RssReader.exe and what it ships sit.
-        Dim strBin As String = Path.GetDirectoryName(New Uri(GetType(StartTests).Assembly.CodeBase).LocalPath)
+        ' The program's folder: a copy of this build's output, where RssReader.exe and what it ships sit.
         Dim strFolder As String = F_NewFolder()
-        For Each strFile As String In Directory.GetFiles(strBin)
-            File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)))
-        Next
-        For Each strSub As String In {"HTML", "images"}
-            Directory.CreateDirectory(Path.Combine(strFolder, strSub))
-            For Each strFile As String In Directory.GetFiles(Path.Combine(strBin, strSub))
-                File.Copy(strFile, Path.Combine(strFolder, strSub, Path.GetFileName(strFile)))
-            Next
-        Next
+        S_CopyProgram(strFolder, True)
         File.WriteAllText(Path.Combine(strFolder, "storage.xml"), STORAGE)
 
         For Each strStart As String In {"first", "next"}
