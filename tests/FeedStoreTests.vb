@@ -64,6 +64,22 @@ Public Class FeedStoreTests
     End Sub
 
     <Fact>
+    Public Sub ChannelEnumerator_WalksEveryFeedOfTheStoreWithThoseInGroups()
+        Dim store As RssReader.C_FeedEdit = F_Common("C_FeedEdit1")
+        store.Clear()
+        store.F_AddFeed(F_NewFeed("http://one.example/rss", "One", "One", 1))
+        store.F_AddFeed(F_Group("Two", "", F_NewFeed("http://two.example/a", "A", "A", 1), F_NewFeed("http://two.example/b", "B", "B", 1)))
+        Dim titles As New List(Of String)
+        Dim channels As New RssReader.ChannelEnumerator
+        While channels.MoveNext()
+            titles.Add(CType(channels.Current, RssReader.C_GetFeedData).m_strTitle)
+        End While
+        titles.Sort()
+        Assert.Equal({"A", "B", "One"}, titles.ToArray())
+        store.Clear()
+    End Sub
+
+    <Fact>
     Public Sub Crypto_KeepsEmptyAndMarksEncodedPasswords()
         Dim crypto As New RssReader.C_Crypto
         Assert.Equal("", crypto.F_Encrypt(""))
