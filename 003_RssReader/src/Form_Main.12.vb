@@ -226,19 +226,12 @@ Partial Public Class Form_Main
     '' Add feed or feed group to the tree view
     Public Sub S_Feeds_LoadFeeds(ByVal Feed As C_GetFeedData, _
                                  Optional ByRef parent As TreeNode = Nothing)
-        Dim intUnread As Integer
         Dim treeFeed As TreeNode
-        Dim strTitle As String
         Dim strURL As String = Feed.F_GetFeedURL()
 
-        strTitle = Feed.m_strTitle
-        intUnread = Feed.F_GetUnread()
-
-        If (intUnread > 0) Then
-            strTitle = strTitle & " (" & CStr(intUnread) & ")"
-        End If
-
-        treeFeed = New TreeNode(strTitle)
+        '' Text "Title (unread)" and colour; the new node has no parent yet
+        treeFeed = New TreeNode()
+        S_Feeds_UpdateTitle(Me, treeFeed, Feed)
 
         '' Only load the childs when parent has no feed url
         If (parent Is Nothing OrElse parent.Tag Is Nothing OrElse CStr(parent.Tag).Length = 0) Then
@@ -256,21 +249,9 @@ Partial Public Class Form_Main
         TreeView_Feeds.Font = Common.FontGroupsAndFeeds
 
         If (TypeOf (Feed) Is C_GetFeedGroupData) Then
-            If (intUnread > 0) Then
-                treeFeed.ForeColor = Common.FontColorGroupsUnread
-            Else
-                treeFeed.ForeColor = Common.FontColorGroupsRead
-            End If
-
             treeFeed.ImageIndex = 39
             treeFeed.SelectedImageIndex = 40
         ElseIf (Not Feed Is Nothing) Then
-            If (intUnread > 0) Then
-                treeFeed.ForeColor = Common.FontColorFeedsUnread
-            Else
-                treeFeed.ForeColor = Common.FontColorFeedsRead
-            End If
-
             '' Use feed icon when downloaded
             If (File.Exists(Feed.F_GetIconfile())) Then
                 Try
@@ -409,7 +390,7 @@ Partial Public Class Form_Main
         End If
     End Sub
 
-    '' Node text "Title (unread)" and colour as S_Feeds_LoadFeeds draws them; then its group
+    '' Node text "Title (unread)" and colour of a feed or group; then those of its group
     Private Shared Sub S_Feeds_UpdateTitle(ByVal form As Form_Main, _
                                            ByVal node As TreeNode, _
                                            ByVal Feed As C_GetFeedData)
