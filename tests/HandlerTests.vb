@@ -189,8 +189,8 @@ Public Class HandlerTests
 
     <Fact>
     Public Sub FeedMenuGetNewHeadlines_ChecksTheSelectedFeedAndEnablesItsItemsAgain()
-        ' The feed now has a third headline.
-        Dim strURL As String = "http://127.0.0.1:" & F_Serve(F_FeedXml("News feed", "News", 3, "")) & "/news.xml"
+        ' The feed now has a third headline; the next request fails.
+        Dim strURL As String = "http://127.0.0.1:" & F_Serve(F_FeedXml("News feed", "News", 3, ""), Nothing) & "/news.xml"
         F_RunClosingDialogs(Sub()
                                 Dim form As Form_Main = F_Start(strURL)
                                 F_Common("C_RegistryEdit1").S_AddKeyValue("ShowPopupG", "True")
@@ -202,6 +202,27 @@ Public Class HandlerTests
                                 Assert.Equal(3, form.F_Feeds_GetSelectedFeed().Count)
                                 Assert.True(CBool(F_Get(form, "MenuItem_F_GetNewFeedHeadlines").Enabled))
                                 Assert.True(CBool(F_Get(form, "MenuItem_S_GetAllNewHeadlines").Enabled))
+                                ' A failed check marks the feed's node.
+                                F_Get(form, "MenuItem_F_GetNewFeedHeadlines").PerformClick()
+                                S_Join(form, "m_tw2")
+                                Assert.Equal(F_Common("FontColorFeedsFailed"), form.F_Feeds_GetTreeNode(strURL).ForeColor)
+                                form.Dispose()
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Check_PopsUpTheNewHeadlinesOfThisCheckOnly_AndSavesThem()
+        ' Each check finds one more headline.
+        Dim strURL As String = "http://127.0.0.1:" & F_Serve(F_FeedXml("News feed", "News", 3, ""), F_FeedXml("News feed", "News", 4, "")) & "/news.xml"
+        F_RunClosingDialogs(Sub()
+                                Dim form As Form_Main = F_Start(strURL)
+                                Dim popup As ListBox = F_Get(F_Common("FormPopup"), "ListBox_NewHeadlines")
+                                For Each strNew As String In {"News 3", "News 4"}
+                                    form.S_Headlines_BackgroundCheckForNewHeadlines(False, Nothing)
+                                    S_Join(form, "m_tw")
+                                    Assert.Equal({strNew}, popup.Items.Cast(Of C_Headline)().Select(Function(h) h.m_strTitle).ToArray())
+                                    Assert.Contains("<title>" & strNew & "</title>", File.ReadAllText(F_StoragePath()))
+                                Next
                                 form.Dispose()
                             End Sub)
     End Sub

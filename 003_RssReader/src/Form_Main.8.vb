@@ -442,7 +442,7 @@ Partial Public Class Form_Main
 								Next
 
 								If (Not form.TreeView_Feeds.SelectedNode Is Nothing) AndAlso (form.TreeView_Feeds.SelectedNode.Tag Is FeedData.F_GetFeedURL()) Then
-									form.S_Preview_LoadHTMLFile(FeedData.F_GetHTMLfile(False))
+									form.S_Preview_CreateHTMLFile(FeedData)
 								End If
 							End If
 						End If
@@ -486,7 +486,7 @@ Partial Public Class Form_Main
 			Else
 				form.Timer_CheckForNewHeadlines.Interval = 1000
 			End If
-			form.Timer_CheckForNewHeadlines.Enabled = True
+			form.Invoke(New MyEmpty(AddressOf form.Timer_CheckForNewHeadlines.Start))
 		End If
 
 		If (bCheckTimer) Then
@@ -519,7 +519,7 @@ Partial Public Class Form_Main
 	End Sub
 
 	'Starts the check for new headlines on m_tw, one check at a time. The worker enables the Get
-	'items and the timer again when it ends, timed from DateTimerOffset.
+	'items and, on the form's thread, the timer again when it ends, timed from DateTimerOffset.
 	Public Sub S_Headlines_BackgroundCheckForNewHeadlines(ByVal bCheckTimer As Boolean, ByVal Feed As C_GetFeedData)
 		If Not m_tw.IsAlive Then
 			Timer_CheckForNewHeadlines.Enabled = False
@@ -547,15 +547,16 @@ Partial Public Class Form_Main
 	'Function that pops the new headlines popup.
 	Public Shared Sub S_System_PopupNewHeadlinesPopup(ByVal form As Form_Main)
 		If form.m_arNewHeadlines.Count > 0 Then
-			If C_RegistryEdit1.getIntOption("ShowPopup", 1) = 1 And Not C_RegistryEdit1.getBooleanOption("ShowPopupG", False) Then
+			If Not C_RegistryEdit1.getBooleanOption("ShowPopupG", False) Then
 				With FormPopup
 					.FormMain = form
+					.ListBox_NewHeadlines.Items.Clear()
 					Dim intCount As Integer
 					For intCount = 0 To form.m_arNewHeadlines.Count - 1
 						.ListBox_NewHeadlines.Items.Add(form.m_arNewHeadlines.Item(intCount))
 					Next
 					Form_Popup.intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", 60)
-					.Close()
+					.Opacity = 1
 					.ShowDialog()
 				End With
 			End If
@@ -637,7 +638,7 @@ Partial Public Class Form_Main
 				form.S_Preview_CreateHTMLFile(FeedData)
 			End If
 
-			form.S_Feeds_UpdateNumberUnreadHeadlines(FeedData)
+			If MyI <> -1 Then form.S_Feeds_UpdateNumberUnreadHeadlines(FeedData)
 		End If
 
 		If (MyI > 0 Or MyI2 > 0) Then

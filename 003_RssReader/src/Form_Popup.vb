@@ -127,12 +127,12 @@ Partial Public Class Form_Popup
 
     Private Sub Timer_PopupTime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_PopupTime.Tick
         Try
-            ' Counts down to 1, then hides on the following tick. Hide keeps the form alive
-            ' instead of disposing it.
+            ' Counts down to 1, then hides on the following tick. Setting DialogResult ends
+            ' ShowDialog and keeps the form alive instead of disposing it.
             If intSeconds > 1 Then
                 intSeconds = intSeconds - 1
             Else
-                Me.Hide()
+                Me.DialogResult = DialogResult.OK
             End If
 
             Label_PopupTimer.Text = intSeconds & " seconds left"
@@ -147,7 +147,8 @@ Partial Public Class Form_Popup
             ' At 0.025 per 10 ms tick the fade takes 40 ticks, about 0.4 s or longer.
             Me.Opacity -= 0.025
         Else
-            Me.Hide()
+            Timer_FadeAway.Enabled = False
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
