@@ -312,6 +312,7 @@ Partial Public Class Form_Main
 			Registry = Registry.CreateSubKey("Gartelor")
 			Registry = Registry.CreateSubKey("RssReaderPath")
 			Registry.SetValue("Path", Application.StartupPath)
+			Registry.Close()
 
 			'Third we start the download the new version.
 			Dim strTempPath As String = System.IO.Path.GetTempPath() & Application.ProductName & Application.ProductVersion
@@ -361,7 +362,7 @@ Partial Public Class Form_Main
 			WriterStream.Close()
 
 			If File.Exists(Application.StartupPath & "\InstallStarter.exe") Then
-				Dim psiSetupInfo As New ProcessStartInfo(Application.StartupPath & "\InstallStarter.exe", strTempPath)
+				Dim psiSetupInfo As New ProcessStartInfo(IO.Path.Combine(Application.StartupPath, "InstallStarter.exe"), strTempPath)
 				Process.Start(psiSetupInfo)
 				form.S_System_ShutDown()
 			Else
