@@ -42,6 +42,7 @@ Public Class FeedStoreTests
         Assert.Equal({"First", "Second"}, feed2.Cast(Of RssReader.C_Headline).Select(Function(h) h.m_strTitle).ToArray())
         Assert.False(feed2.F_GetHeadlineAt(0).m_bRead)
         Assert.True(feed2.F_GetHeadlineAt(1).m_bRead)
+        Assert.False(feed2.F_GetHeadlineAt(0).m_bNew)
         Assert.Equal("http://twenty.example/logo.png", feed2.m_Image.m_strURL)
         Assert.Equal("Logo", feed2.m_Image.m_strTitle)
         Assert.True(feed2.m_boolUseAuthentication)

@@ -161,6 +161,16 @@ Public Class HandlerTests
                                     S_MouseDown(form, form.F_Feeds_GetTreeNode(FEED_URL), MouseButtons.Left)
                                     F_Get(form, "ListView_Headlines").Items(1).Selected = True
                                     F_Get(form, "MenuItem_H_EmailToFriend").PerformClick()
+                                    ' Mark as important marks the selected one; then a right click on a plain one,
+                                    ' where the button goes down before the selection changes, offers Mark again.
+                                    Dim list As ListView = F_Get(form, "ListView_Headlines")
+                                    F_Get(form, "MenuItem_H_MarkAsImportant").PerformClick()
+                                    list.Items(1).Selected = False
+                                    S_Raise(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                                    list.Items(0).Selected = True
+                                    S_Raise(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                                    F_Get(form, "MenuItem_H_MarkAsImportant").PerformClick()
+                                    Assert.Equal({1, 1}, form.F_Feeds_GetSelectedFeed().Cast(Of C_Headline)().Select(Function(h) h.m_nImportance).ToArray())
                                     F_Get(form, "ListView_Headlines").Items(1).Selected = False
                                     F_Get(form, "ListView_Headlines").Items(0).Selected = True
                                     F_Get(form, "MenuItem_H_Delete").PerformClick()

@@ -152,7 +152,7 @@ Public Class C_FeedEdit
 
     ''' <summary>
     ''' A stored feed of the class that its version calls for, filled by F_Parse from its rss
-    ''' element.
+    ''' element. Its headlines were new when they were fetched, not now.
     ''' </summary>
     Private Function F_LoadFeed(ByVal nodeRSS As Xml.XmlNode) As C_GetFeedData
         Dim data As C_GetFeedData
@@ -168,6 +168,7 @@ Public Class C_FeedEdit
         data.m_strRelease = strRelease
         data.S_LoadXML(nodeRSS.OuterXml)
         data.F_Parse("")
+        data.F_MarkAllOld()
         Return data
     End Function
 

@@ -525,7 +525,7 @@ Public Class C_GetFeedData
             If Me.m_nDateFilterMin = 0 Then strTimeperiod = "all " Else If Me.m_nDateFilterMin = 1 Then strTimeperiod = "today " Else If Me.m_nDateFilterMin = 60 Then strTimeperiod = "last hour " Else If Me.m_nDateFilterMin < 60 Then strTimeperiod = "last " & CStr(Me.m_nDateFilterMin) & " minutes " Else strTimeperiod = "last " & CStr(Me.m_nDateFilterMin / 60) & " hours "
 
             nTimeComparer = Me.m_nDateFilterMin
-            If nTimeComparer = 0 Then nTimeComparer = CInt(DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now)), Now()))
+            If nTimeComparer = 1 Then nTimeComparer = CInt(DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now)), Now()))
             If strKeyWoordFilter.Length > 0 Then strKeywordText = " with keyword " + strKeyWoordFilter Else strKeywordText = ""
 
             If intTypeFilter > 0 Then

@@ -614,7 +614,7 @@ Partial Public Class Form_Main
         Dim feed As C_GetFeedData = F_Feeds_GetSelectedFeed()
         ' The menu text is the only record of the toggle state. Both the H and ME menus are given
         ' the same text, so any change to these literals must be made in all four places.
-        If MenuItem_H_MarkAsImportant.Text = "Mark as important" Then
+        If MenuItem_H_MarkAsImportant.Text.Replace("&", "") = "Mark as important" Then
             boolMark = True
             MenuItem_H_MarkAsImportant.Text = "Unmark as important"
             MenuItem_ME_MarkAsImportant.Text = "Unmark as important"

@@ -379,13 +379,14 @@ Partial Public Class Form_Main
         S_Preview_CreateHTMLFile(Feed)
     End Sub
 
-    '' Show the unread count of a feed or group, and of its group, in the tree view
+    '' Show the unread count of a feed or group, of its group and of a group's feeds, in the tree view
     Public Sub S_Feeds_UpdateNumberUnreadHeadlines(ByVal Feed As C_GetFeedData)
         If (Not Feed Is Nothing) Then
             Dim curNode As TreeNode = F_Feeds_GetTreeNode(Feed.F_GetFeedURL(), Nothing)
 
             If (Not curNode Is Nothing) Then
                 S_Feeds_UpdateTitle(Me, curNode, Feed)
+                S_Feeds_MarkAllAsUnread(curNode)
             End If
         End If
     End Sub
@@ -566,6 +567,25 @@ Partial Public Class Form_Main
                 ' Only a single selection is handled. With several selected, the menus and preview
                 ' stay as they were.
                 If (ListView_Headlines.SelectedItems.Count = 1) Then
+                    Dim item As ListViewItem = ListView_Headlines.SelectedItems(0)
+                    ' SubItems(7) holds the headline's MD5 key, the same value
+                    ' S_Headlines_Select matches. The list items need at least eight subitems.
+                    Dim curHeadline As C_Headline = _
+                        curFeed.F_GetHeadline(item.SubItems(7).Text)
+
+                    If (Not curHeadline Is Nothing) Then
+                        If (curHeadline.m_nImportance = 0) Then
+                            MenuItem_H_MarkAsImportant.Text = "Mark as important"
+                            MenuItem_ME_MarkAsImportant.Text = "Mark as important"
+                        Else
+                            MenuItem_H_MarkAsImportant.Text = "Unmark as important"
+                            MenuItem_ME_MarkAsImportant.Text = "Unmark as important"
+                        End If
+                    Else
+                        MenuItem_H_MarkAsImportant.Text = "Mark as important"
+                        MenuItem_ME_MarkAsImportant.Text = "Mark as important"
+                    End If
+
                     If Not m_bCMClicked Then
                         MenuItem_ME_MarkAsImportant.Enabled = True
                         MenuItem_MT_OpenInBrowser.Enabled = True
@@ -575,25 +595,6 @@ Partial Public Class Form_Main
 
                         MenuItem_H_MarkAsRead.Enabled = False
                         MenuItem_H_MarkAsUnread.Enabled = True
-
-                        Dim item As ListViewItem = ListView_Headlines.SelectedItems(0)
-                        ' SubItems(7) holds the headline's MD5 key, the same value
-                        ' S_Headlines_Select matches. The list items need at least eight subitems.
-                        Dim curHeadline As C_Headline = _
-                            curFeed.F_GetHeadline(item.SubItems(7).Text)
-
-                        If (Not curHeadline Is Nothing) Then
-                            If (curHeadline.m_nImportance = 0) Then
-                                MenuItem_H_MarkAsImportant.Text = "Mark as important"
-                                MenuItem_ME_MarkAsImportant.Text = "Mark as important"
-                            Else
-                                MenuItem_H_MarkAsImportant.Text = "Unmark as important"
-                                MenuItem_ME_MarkAsImportant.Text = "Unmark as important"
-                            End If
-                        Else
-                            MenuItem_H_MarkAsImportant.Text = "Mark as important"
-                            MenuItem_ME_MarkAsImportant.Text = "Mark as important"
-                        End If
 
                         '' Mark headline as read
                         If (Not curHeadline Is Nothing) Then

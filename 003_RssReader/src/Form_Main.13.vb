@@ -531,6 +531,7 @@ Partial Public Class Form_Main
                 S_Preview_LoadHTMLFile(C_FeedEdit1.F_MyFeedsHTMLfile)
             End If
         Else
+            Feed.m_nDateFilterMin = intDateFilterMin
             If TypeOf (Feed) Is C_GetFeedGroupData Then
                 Dim groupData As C_GetFeedGroupData
                 groupData = CType(Feed, C_GetFeedGroupData)

@@ -270,7 +270,7 @@ Partial Public Class Form_Main
 				ComboBox_DateFilter.Items.Add(Item)
 				If Item.m_nValue = C_RegistryEdit1.getIntOption("DateFilter", 0) Then
 					ComboBox_DateFilter.SelectedIndex = intCountDate
-					intDateFilterMin = intCountDate
+					intDateFilterMin = Item.m_nValue
 				End If
 			Next
 
