@@ -23,7 +23,7 @@ Public Class Form_AddFeed
         Dim strURL As String
 
         myClipboard = Clipboard.GetDataObject
-        If myClipboard.GetDataPresent(DataFormats.Text) Then
+        If Not myClipboard Is Nothing AndAlso myClipboard.GetDataPresent(DataFormats.Text) Then
             strURL = myClipboard.GetData(DataFormats.Text)
             If strURL.ToLower.StartsWith("http://") Then
                 Me.TextBox_URL.Text = strURL

@@ -9,9 +9,9 @@ Partial Public Class Form_AddNewGroupWarning
     End Sub
 
     Private Sub Button_Yes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_Yes.Click
-        ' The checkbox state is saved only when Yes is pressed; Cancel leaves the stored
-        ' GroupWarning setting unchanged.
-        Common.C_RegistryEdit1.S_AddKeyValue("GroupWarning", chckGroupWarning.Checked)
+        ' The checkbox ("Do not show this warning again") is saved, as Not Checked, only when Yes
+        ' is pressed; Cancel leaves the stored GroupWarning setting unchanged.
+        Common.C_RegistryEdit1.S_AddKeyValue("GroupWarning", Not chckGroupWarning.Checked)
         Common.C_RegistryEdit1.S_SaveKeys()
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -12,7 +12,7 @@ Partial Public Class Form_ImportEntry
 
     Private Sub Form_ImportEntry_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim iData As System.Windows.Forms.IDataObject = Clipboard.GetDataObject()
-        If iData.GetDataPresent(DataFormats.Text) Then
+        If Not iData Is Nothing AndAlso iData.GetDataPresent(DataFormats.Text) Then
             Dim s As String = CType(iData.GetData(DataFormats.Text), String)
             If s.ToLower.StartsWith("http://") Then TextBox_Address.Text = s
         Else
@@ -34,10 +34,11 @@ Partial Public Class Form_ImportEntry
     End Sub
 
     ''' <summary>
-    ''' Only one of strImportAddress or strImportPath is set here. Common.boolWebImport, set by the
-    ''' check box handlers, tells which one applies.
+    ''' Only one of strImportAddress or strImportPath is set here. Common.boolWebImport, set here
+    ''' from the web check box, tells which one applies.
     ''' </summary>
     Private Sub Button_Next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Next.Click
+        Common.boolWebImport = CheckBox_ImportFromWeb.Checked
         If CheckBox_ImportFromWeb.Checked = True Then 'User selected to import data from web
             ' Accepts any text of 5 or more characters. For example "a.xml" (5) passes and "a.b"
             ' (3) is refused; the format is not checked.

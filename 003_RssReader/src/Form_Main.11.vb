@@ -452,10 +452,15 @@ Partial Public Class Form_Main
                     Dim boolNeedToUpdateFeed As Boolean = False
                     ' A URL change removes the files held under the old address before the new URL
                     ' is set. The stored selection follows the new URL.
-                    If feedData.m_strLink <> FeedPropertiesForm1.url.Text Then
+                    If feedData.F_GetFeedURL <> FeedPropertiesForm1.url.Text Then
                         feedData.F_DelFiles()
+                        ' The store, or its group, keys the feed by its URL, as the node's Tag does.
+                        If Not C_FeedEdit1.F_ChangeFeedURL(feedData.F_GetFeedURL, FeedPropertiesForm1.url.Text) Then
+                            feedData.m_group.m_childs.Remove(feedData.F_GetFeedURL)
+                            feedData.m_group.m_childs.Add(FeedPropertiesForm1.url.Text, feedData)
+                        End If
                         feedData.F_SetURL(FeedPropertiesForm1.url.Text)
-                        feedData.m_strLink = FeedPropertiesForm1.url.Text
+                        TreeView_Feeds.SelectedNode.Tag = FeedPropertiesForm1.url.Text
                         m_strSelected = FeedPropertiesForm1.url.Text
                         C_RegistryEdit1.S_AddKeyValue("Selected", m_strSelected)
                         C_RegistryEdit1.S_SaveKeys()

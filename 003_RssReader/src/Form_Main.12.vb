@@ -97,7 +97,7 @@ Partial Public Class Form_Main
 
                 ' Removed before the new node is added, so only one node carries this feed's URL
                 ' as Tag. toGroup was looked up first, while the old node was still in place.
-                TreeView_Feeds.SelectedNode.Remove()
+                F_Feeds_GetTreeNode(curFeed.F_GetFeedURL(), Nothing).Remove()
 
                 ' Add item to the tree view.
                 If (Not toGroup Is Nothing) Then

@@ -174,6 +174,7 @@ Partial Public Class Form_Main
 			Else
 				MenuItem_S_ShowPopup.Checked = True
 			End If
+			MenuItem_S_SoundOn.Checked = (intSound <> 2)
 
 			intStep = ERR_VERSION_STEP3
 			'Write the stylsheet if is the first time the program is runned.
@@ -194,6 +195,7 @@ Partial Public Class Form_Main
 			ColumnHeader_Comments.Width = C_RegistryEdit1.getIntOption("LVCommentsWidth", 250)
 			intStep = 14
 			TreeView_Feeds.Width = C_RegistryEdit1.getIntOption("FeedsWidth", 210)
+			ListView_Headlines.Height = C_RegistryEdit1.getIntOption("HeadlinesHeight", 128)
 			m_bCollapsed = C_RegistryEdit1.getBooleanOption("Collapsed", False)
 
 			intStep = 15

@@ -348,10 +348,13 @@ Partial Public Class Form_Main
             Common.C_RegistryEdit1.S_AddKeyValue("HideFeeds", "True")
             Common.C_RegistryEdit1.S_SaveKeys()
         End If
-        boolLoadHeadlines = True
-        ' To prevent crappy update when width change
-        TreeView_Feeds.Width = Common.C_RegistryEdit1.getIntOption("FeedsWidth", 208)
-        boolLoadHeadlines = False
+        ' Look if the menu is checked = check if feeds are visible
+        If MenuItem_MV_Feeds.Checked Then
+            boolLoadHeadlines = True
+            ' To prevent crappy update when width change
+            TreeView_Feeds.Width = Common.C_RegistryEdit1.getIntOption("FeedsWidth", 208)
+            boolLoadHeadlines = False
+        End If
         ' Reload constrolss
         S_System_SetControls()
     End Sub

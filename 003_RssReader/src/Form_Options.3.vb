@@ -339,8 +339,6 @@ Partial Public Class Form_Options
             ' The password is stored as returned by C_Crypto1.F_Encrypt, not as typed.
             Common.C_RegistryEdit1.S_AddKeyValue("ProxyPassword", Common.C_Crypto1.F_Encrypt(Textbox_ProxyPassword.Text))
 
-            Common.C_RegistryEdit1.S_SaveKeys()
-
             'browserstatus
             Common.C_RegistryEdit1.S_AddKeyValue("BrowserStatus", CheckBox_BrowserStatus.Checked)
 
@@ -352,6 +350,8 @@ Partial Public Class Form_Options
 
             'custom stylesheet file
             Common.C_RegistryEdit1.S_AddKeyValue("CustomStyleSheetFile", TextBox_CustomStyleSheetFile.Text)
+
+            Common.C_RegistryEdit1.S_SaveKeys()
 
         Catch ex As Exception
             ' The number shown is intErrorFlag, so "Error: 12" means the FontHeadlinesUnread step
