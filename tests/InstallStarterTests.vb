@@ -112,6 +112,23 @@ Public Class InstallStarterTests
         Assert.Equal(2, files.Count)
     End Sub
 
+    ' A damaged package stops the unpacking, so that no part of it gets installed.
+    <Fact>
+    Public Sub UnPack_FailsOnATruncatedZipOrADamagedGzipInside()
+        Dim strFolder As String = F_NewFolder()
+        S_WriteZip(Path.Combine(strFolder, "pack.zip"), "Setup.msi", "readme.txt")
+        Dim data() As Byte = File.ReadAllBytes(Path.Combine(strFolder, "pack.zip"))
+        File.WriteAllBytes(Path.Combine(strFolder, "pack.zip"), data.Take(data.Length / 3).ToArray())
+        Dim files As New Specialized.StringCollection()
+        Assert.ThrowsAny(Of Exception)(Sub() Utils.UnPack(Path.Combine(strFolder, "pack.zip"), strFolder & "\", ArchTypeEnum.ZIP, files))
+
+        Using zip As New ZipOutputStream(File.Create(Path.Combine(strFolder, "gz.zip")))
+            zip.PutNextEntry(New ZipEntry("notes.txt.gz"))
+            zip.Write({31, 139, 8, 0, 0, 0, 0, 0, 0, 3, 1, 2, 3, 4, 5, 6}, 0, 16)
+        End Using
+        Assert.ThrowsAny(Of Exception)(Sub() Utils.UnPack(Path.Combine(strFolder, "gz.zip"), strFolder & "\", ArchTypeEnum.ZIP, files))
+    End Sub
+
     <Fact>
     Public Sub UnPack_SkipsEntriesOfAFolderOutsideTheTarget()
         Dim strParent As String = F_NewFolder()

@@ -83,10 +83,10 @@ Public Class Utils
 			Dim name As String
 			Dim entry As ICSharpCode.SharpZipLib.Zip.ZipEntry
 			
-			entry = inb.GetNextEntry()
-			result = New Collections.Specialized.StringCollection()
-			zipdir = unpackTo
 			Try
+				entry = inb.GetNextEntry()
+				result = New Collections.Specialized.StringCollection()
+				zipdir = unpackTo
 				While Not (entry Is Nothing)
 					dir = Path.GetDirectoryName(entry.Name)
 					name = Path.GetFileName(entry.Name)
@@ -121,10 +121,9 @@ Public Class Utils
 					End If
 					entry = inb.GetNextEntry()
 				End While
-			Catch
 			Finally
 				inb.Close()
-				oneFile.Close()
+				If oneFile IsNot Nothing Then oneFile.Close()
 			End Try
 		Else
 			MsgBox("Auto update failed, file " + packFilename + " is missing. Try to update program manually, info and download at http://www.newsfeed-app.example")
@@ -151,7 +150,6 @@ Public Class Utils
 				End If
 			End While
 			oneFile.Flush()
-		Catch
 		Finally
 			oneFile.Close()
 			inb.Close()
@@ -216,10 +214,9 @@ Public Class Utils
 				End If
 				entry = inb.GetNextEntry()
 			End While
-		Catch
 		Finally
-			inb.Close()
-			oneFile.Close()
+			If inb IsNot Nothing Then inb.Close()
+			If oneFile IsNot Nothing Then oneFile.Close()
 		End Try
 		Return result
 	End Function
@@ -235,10 +232,9 @@ Public Class Utils
 			oneFile = File.Create(filename)
 			ICSharpCode.SharpZipLib.BZip2.BZip2.Decompress(inb, oneFile, False)
 			oneFile.Flush()
-		Catch
 		Finally
-			inb.Close()
-			oneFile.Close()
+			If inb IsNot Nothing Then inb.Close()
+			If oneFile IsNot Nothing Then oneFile.Close()
 		End Try
 		
 		Dim result As New Collections.Specialized.StringCollection()
@@ -267,7 +263,12 @@ Public Class Starter
 
 		pack = args(1)
 		unpackTo = Path.GetDirectoryName(pack)
-		UnPack(pack, unpackTo + "\", ArchTypeEnum.ZIP, files)
+		Try
+			UnPack(pack, unpackTo + "\", ArchTypeEnum.ZIP, files)
+		Catch exp As Exception
+			MsgBox("Error while unpacking new RssReader", MsgBoxStyle.Critical)
+			End
+		End Try
 		
 		Dim exePath As String = ""
 		regKey = Registry.CurrentUser.CreateSubKey("Software")
