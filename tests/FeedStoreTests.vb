@@ -122,6 +122,38 @@ Public Class FeedStoreTests
     End Sub
 
     <Fact>
+    Public Sub UpdateIconFile_KeepsTheSitesIconAndWritesNoneForASiteWithout()
+        S_CopyProgram(Application.StartupPath, False)
+        Dim feed As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS20, "http://127.0.0.1:" & F_Serve(Function(strPath, n) If(strPath = "/favicon.ico", "icon", Nothing)) & "/rss")
+        Assert.True(feed.F_UpdateIconFile())
+        Assert.Equal("icon", File.ReadAllText(feed.m_strIcon))
+        File.Delete(feed.m_strIcon)
+        Dim bare As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS20, "http://127.0.0.1:" & F_Serve(Function(strPath, n) Nothing) & "/rss")
+        bare.F_UpdateIconFile()
+        Assert.Equal("", bare.m_strIcon)
+        Assert.False(File.Exists(bare.F_GetIconfile()))
+    End Sub
+
+    <Fact>
+    Public Sub WebCommunication_ReceivesAFeedThroughTheDetectedProxyWithoutAnErrorBox()
+        Dim reg As RssReader.C_RegistryEdit = F_Common("C_RegistryEdit1")
+        reg.S_AddKeyValue("Proxy", True)
+        reg.S_AddKeyValue("ProxyAuto", True)
+        ClosedDialogs.Clear()
+        Dim strURL As String = "http://127.0.0.1:" & F_Serve(RSS20) & "/rss"
+        Try
+            F_RunClosingDialogs(Sub()
+                                    Dim strStatus As String = "", bConnected As Boolean, strUser As String = "", strPassword As String = "", strModified As String = "", strEtag As String = ""
+                                    Dim doc As Xml.XmlDocument = New RssReader.C_WebCommunication().F_ReceivePage(strURL, strStatus, bConnected, False, strUser, strPassword, False, strModified, strEtag)
+                                    Assert.Equal("Twenty", doc.SelectSingleNode("rss/channel/title").InnerText)
+                                End Sub)
+        Finally
+            reg.S_AddKeyValue("Proxy", False)
+        End Try
+        Assert.Empty(ClosedDialogs)
+    End Sub
+
+    <Fact>
     Public Sub Overview_ListsTheHeadlinesOfEveryFeed()
         S_CopyProgram(Application.StartupPath, False)
         Dim store As New RssReader.C_FeedEdit

@@ -94,10 +94,7 @@ Public Module ReaderUtil
         store.F_SaveFeedData(F_StoragePath())
         store.Clear()
 
-        ' F_LoadKeys adds the stored expanded groups to those it holds (the program loads once a
-        ' process): emptied first, so that the save writes the stored list back as it was.
         Dim reg As RssReader.C_RegistryEdit = F_Common("C_RegistryEdit1")
-        reg.arrayKeyData.Clear()
         reg.F_LoadKeys()
         reg.S_AddKeyValue("CheckFeeds", "False")
         S_SaveOptions(reg, options)
@@ -107,10 +104,8 @@ Public Module ReaderUtil
         Return F_ShowReader()
     End Function
 
-    ' Shows a new main window and waits for its start-up timer. The expanded groups are emptied
-    ' first, so that the window's Load loads the options as in a new process.
+    ' Shows a new main window and waits for its start-up timer.
     Public Function F_ShowReader() As RssReader.Form_Main
-        CType(F_Common("C_RegistryEdit1"), RssReader.C_RegistryEdit).arrayKeyData.Clear()
         S_CopyProgram(Application.StartupPath, False)
         Dim form As New RssReader.Form_Main()
         form.Show()

@@ -14,14 +14,13 @@ Public Class C_RegistryEdit
     ''' </summary>
     Public Function F_LoadKeys() As Boolean
         Dim bSuccess As Boolean = False
+        Dim regkey As Microsoft.Win32.RegistryKey = Nothing
         Try
             Clear()
+            arrayKeyData.Clear()
 
             Dim bWritePriorities As Boolean = False
-            Dim regkey As Microsoft.Win32.RegistryKey
-            regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software")
-            regkey = regkey.CreateSubKey("Gartelor")
-            regkey = regkey.CreateSubKey("RssReader")
+            regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Gartelor\RssReader")
 
             If regkey IsNot Nothing Then
                 For Each Keyvalue As String In regkey.GetValueNames()
@@ -36,6 +35,7 @@ Public Class C_RegistryEdit
             regkey.Close()
             bSuccess = True
         Catch ex As Exception
+            If regkey IsNot Nothing Then regkey.Close()
         End Try
 
         Return bSuccess
@@ -106,12 +106,10 @@ Public Class C_RegistryEdit
     End Sub
 
     Public Sub S_SaveKeys()
+        Dim regkey As Microsoft.Win32.RegistryKey = Nothing
         Try
             Dim bWritePriorities As Boolean = False
-            Dim regkey As Microsoft.Win32.RegistryKey
-            regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software")
-            regkey = regkey.CreateSubKey("Gartelor")
-            regkey = regkey.CreateSubKey("RssReader")
+            regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Gartelor\RssReader")
 
             If regkey IsNot Nothing Then
                 For Each de As DictionaryEntry In Me
@@ -124,6 +122,7 @@ Public Class C_RegistryEdit
             regkey.Close()
 
         Catch ex As Exception
+            If regkey IsNot Nothing Then regkey.Close()
         End Try
     End Sub
 

@@ -53,7 +53,10 @@ Public Class C_WebCommunication
                        bConnected = True
                        k = 4
                        Try
-                           myDoc.Load(New XmlTextReader(XMLStream))
+                           Dim xmlReader As New XmlTextReader(XMLStream)
+                           ' With no resolver, loading never fetches an external DTD or entity.
+                           xmlReader.XmlResolver = Nothing
+                           myDoc.Load(xmlReader)
                        Catch ex As Exception
                            e = ex
                            strStatus = e.Message
@@ -70,6 +73,7 @@ Public Class C_WebCommunication
                End If
            Catch ex As Exception
                e = ex
+               If myWebStream IsNot Nothing Then myWebStream.Close()
                If InStr(e.Message.ToLower, "the request was aborted") > 0 Then
                    strStatus = "The request was aborted: The request was canceled."
                Else
@@ -141,7 +145,7 @@ Public Class C_WebCommunication
                            If CType(ex2.Response, HttpWebResponse).StatusCode = HttpStatusCode.ProxyAuthenticationRequired AndAlso myWebRequest.Proxy IsNot Nothing Then
                                Do
                                    form = New Form_ProxyAuthentication
-                                   form.lblProxy.Text = CType(myWebRequest.Proxy, WebProxy).Address.ToString
+                                   form.lblProxy.Text = myWebRequest.Proxy.GetProxy(New Uri(strURL)).ToString
                                    form.ShowDialog()
                                    If form.DialogResult = DialogResult.OK Then
                                        strStatus = ""
@@ -188,9 +192,11 @@ Public Class C_WebCommunication
                                                Exit Do
                                            Catch exc As WebException
                                                Beep()
-                                               If CType(ex2.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
+                                               If exc.Response IsNot Nothing AndAlso CType(exc.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
                                                    Beep()
                                                    MsgBox("Error wrong user name or password for feed " & strURL, MsgBoxStyle.Critical, "RssReader")
+                                               Else
+                                                   Exit Do
                                                End If
                                            End Try
                                        Else
@@ -280,7 +286,8 @@ Public Class C_WebCommunication
                    'Dec 2008
                    'Option to preset autodetection
                    If Common.C_RegistryEdit1.getBooleanOption("ProxyAuto", Form_Options.DEFAULT_PROXYAUTO) Then
-                       myWebProxyAuto = Net.WebRequest.DefaultWebProxy.GetProxy(New Uri(strURL))
+                       myWebProxyAuto = Net.WebRequest.DefaultWebProxy
+                       myWebRequest.Proxy = myWebProxyAuto
                    Else
                        Dim myWebProxy As New System.Net.WebProxy(Common.C_RegistryEdit1.getStringOption("ProxyAddress", ""), Common.C_RegistryEdit1.getIntOption("ProxyPort", Form_Options.DEFAULT_PROXYPORT))
 

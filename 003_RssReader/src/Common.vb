@@ -86,8 +86,9 @@ Module Common
         Dim intStep As Integer = 0
         Dim xmlDoc As New XmlDocument()
         bConnected = False
+        Dim stream As Stream = Nothing
         Try
-            Dim stream As Stream = F_GetWebStream(strURL, strUser, strPassword)
+            stream = F_GetWebStream(strURL, strUser, strPassword)
             intStep = 1
             If stream IsNot Nothing Then
                 Dim gZipOutput As New MemoryStream(1)
@@ -135,7 +136,8 @@ Module Common
                 strParsed = "time out"
             End If
         Catch ex As Exception
-            ' Any other failure returns an empty document.
+            ' Any other failure closes the response stream and returns an empty document.
+            If stream IsNot Nothing Then stream.Close()
             xmlDoc = New XmlDocument()
         End Try
         Return xmlDoc
@@ -184,7 +186,7 @@ Module Common
 
                                     response = request.GetResponse
                                 Catch ex2 As Exception
-                                    If CType(ex.Response, System.Net.HttpWebResponse).StatusCode = 401 Then
+                                    If TypeOf ex2 Is WebException AndAlso CType(ex2, WebException).Response IsNot Nothing AndAlso CType(CType(ex2, WebException).Response, System.Net.HttpWebResponse).StatusCode = 401 Then
                                         MsgBox("Authentication failed")
                                     End If
                                 End Try
@@ -228,11 +230,13 @@ Module Common
     End Function
     Public Function F_GetFile(ByVal strURL As String, ByVal strSavePath As String, ByRef strUser As String, ByRef strPassword As String) As Boolean
         ' Stays False unless the whole copy finishes. FileMode.Create overwrites an existing file
-        ' at strSavePath.
+        ' at strSavePath once the address answers.
         F_GetFile = False
+        Dim stream As Stream = Nothing, FileAppFile As FileStream = Nothing
         Try
-            Dim stream As Stream = F_GetWebStream(strURL, strUser, strPassword)
-            Dim FileAppFile As New FileStream(strSavePath, FileMode.Create)
+            stream = F_GetWebStream(strURL, strUser, strPassword)
+            If stream Is Nothing Then Exit Function
+            FileAppFile = New FileStream(strSavePath, FileMode.Create)
             Dim read As Integer = 0
             Dim CurByte As Integer = 0
             Dim buffer(2048) As Byte
@@ -249,7 +253,8 @@ Module Common
 
 
         Catch ex As Exception
-
+            If FileAppFile IsNot Nothing Then FileAppFile.Close()
+            If stream IsNot Nothing Then stream.Close()
         End Try
     End Function
     'XML DATA READERS/WRITERS
