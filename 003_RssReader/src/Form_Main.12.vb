@@ -255,8 +255,9 @@ Partial Public Class Form_Main
             '' Use feed icon when downloaded
             If (File.Exists(Feed.F_GetIconfile())) Then
                 Try
-                    Dim icoFeed As New Icon(Feed.F_GetIconfile())
-                    TreeView_Feeds.ImageList.Images.Add(New Icon(icoFeed, 16, 16))
+                    Using icoFeed As New Icon(Feed.F_GetIconfile()), icoSmall As New Icon(icoFeed, 16, 16)
+                        TreeView_Feeds.ImageList.Images.Add(icoSmall)
+                    End Using
 
                     ' Count is read right after Add, so Count - 1 is the index of the icon just
                     ' added. Each load appends another copy.
@@ -495,10 +496,21 @@ Partial Public Class Form_Main
                     ' S_Feeds_LoadFeeds. Lower ones are the built-in images and are never removed
                     ' here.
                     If (curNode.ImageIndex >= intImageListImagesCount) Then
-                        TreeView_Feeds.ImageList.Images.RemoveAt(curNode.ImageIndex)
+                        Dim intRemoved As Integer = curNode.ImageIndex
+                        TreeView_Feeds.ImageList.Images.RemoveAt(intRemoved)
 
                         '' Set to standard image index
                         curNode.ImageIndex = IMAGE_FEED
+                        curNode.SelectedImageIndex = IMAGE_FEED
+
+                        '' The icons after the removed one moved down one place
+                        For Each curFeed As C_GetFeedData In Common.C_FeedEdit1.F_GetAllFeeds()
+                            Dim otherNode As TreeNode = F_Feeds_GetTreeNode(curFeed.F_GetFeedURL(), Nothing)
+                            If (Not otherNode Is Nothing) AndAlso (otherNode.ImageIndex > intRemoved) Then
+                                otherNode.ImageIndex -= 1
+                                otherNode.SelectedImageIndex -= 1
+                            End If
+                        Next
 
                     End If
                 End If
@@ -521,14 +533,14 @@ Partial Public Class Form_Main
         End If
 
         While (curEnumerator.MoveNext())
-            If (curEnumerator.Current.tag.ToLower().StartsWith("http://") = True) Then
+            If (curEnumerator.Current.tag.ToLower().StartsWith("http://") = True) Or (curEnumerator.Current.tag.ToLower().StartsWith("https://") = True) Then
                 boolFeedExist = True
                 Exit While
             Else
                 Dim curEntl As IEnumerator = CType(curEnumerator.Current, TreeNode).Nodes.GetEnumerator
 
                 While (curEntl.MoveNext())
-                    If (curEntl.Current.tag.ToLower().StartsWith("http://") = True) Then
+                    If (curEntl.Current.tag.ToLower().StartsWith("http://") = True) Or (curEntl.Current.tag.ToLower().StartsWith("https://") = True) Then
                         boolFeedExist = True
                         Return
                     End If

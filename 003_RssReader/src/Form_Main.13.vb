@@ -325,10 +325,10 @@ Partial Public Class Form_Main
 
             End If
 
-            ListView_Headlines.EndUpdate()
-
         Catch ex As Exception
             MsgBox("Can't update headline window" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
+        Finally
+            ListView_Headlines.EndUpdate()
         End Try
         boolLoadHeadlines = False
     End Sub
@@ -351,9 +351,10 @@ Partial Public Class Form_Main
     ' <param name="sender"></param>
     ' <param name="e"></param>
     Private Sub AxWebBrowser_Preview_ProgressChange(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_ProgressChangeEvent) Handles AxWebBrowser_Preview.ProgressChange
-        ' Maximum is set first so that Value is checked against the new range.
+        ' Maximum is set first so that the progress is checked against the new range. A progress
+        ' outside it, such as -1 when the page is done, leaves the bar as it is.
         Progressbar1.Maximum = e.progressMax
-        If e.progressMax > Progressbar1.Value Then
+        If e.progress >= Progressbar1.Minimum And e.progress <= Progressbar1.Maximum Then
             Progressbar1.Value = e.progress
         End If
     End Sub

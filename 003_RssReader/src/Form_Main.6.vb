@@ -241,7 +241,7 @@ Partial Public Class Form_Main
         'MenuItem_MF_AddFeedsFromDirectory
         '
         Me.MenuItem_MF_AddFeedsFromDirectory.Index = 2
-        Me.MenuItem_MF_AddFeedsFromDirectory.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftD
+        Me.MenuItem_MF_AddFeedsFromDirectory.Shortcut = System.Windows.Forms.Shortcut.CtrlD
         Me.MenuItem_MF_AddFeedsFromDirectory.Text = "Add feeds from &directory"
         '
         'MenuItem_MF_Separator1
@@ -258,7 +258,7 @@ Partial Public Class Form_Main
         'MenuItem_MF_AddGroup
         '
         Me.MenuItem_MF_AddGroup.Index = 5
-        Me.MenuItem_MF_AddGroup.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftG
+        Me.MenuItem_MF_AddGroup.Shortcut = System.Windows.Forms.Shortcut.CtrlG
         Me.MenuItem_MF_AddGroup.Text = "Add &group"
         '
         'MenuItem_MF_Separator2
@@ -269,7 +269,7 @@ Partial Public Class Form_Main
         'MenuItem_MF_Import
         '
         Me.MenuItem_MF_Import.Index = 7
-        Me.MenuItem_MF_Import.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftI
+        Me.MenuItem_MF_Import.Shortcut = System.Windows.Forms.Shortcut.CtrlI
         Me.MenuItem_MF_Import.Text = "&Import feeds"
         '
         'MenuItem_MF_Export
@@ -435,7 +435,7 @@ Partial Public Class Form_Main
         '
         Me.MenuItem_MV_StatusBar.Checked = True
         Me.MenuItem_MV_StatusBar.Index = 4
-        Me.MenuItem_MV_StatusBar.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftS
+        Me.MenuItem_MV_StatusBar.Shortcut = System.Windows.Forms.Shortcut.CtrlS
         Me.MenuItem_MV_StatusBar.Text = "&Status bar"
         '
         'MenuItem_MV_Separator3
@@ -511,7 +511,7 @@ Partial Public Class Form_Main
         'MenuItem_MT_EmailToFriend
         '
         Me.MenuItem_MT_EmailToFriend.Index = 1
-        Me.MenuItem_MT_EmailToFriend.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftM
+        Me.MenuItem_MT_EmailToFriend.Shortcut = System.Windows.Forms.Shortcut.CtrlM
         Me.MenuItem_MT_EmailToFriend.Text = "E&mail to friend"
         '
         'MenuItem_MT_Separator1
@@ -522,7 +522,7 @@ Partial Public Class Form_Main
         'MenuItem_MT_History
         '
         Me.MenuItem_MT_History.Index = 3
-        Me.MenuItem_MT_History.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftI
+        Me.MenuItem_MT_History.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftH
         Me.MenuItem_MT_History.Text = "H&istory"
         '
         'MenuItem_MT_Separator2

@@ -108,7 +108,7 @@ Partial Public Class Form_Main
 
             If CInt(Label_AddressImage.Tag) = 1 Then
                 If ToolBar1.Width > Label_AddressImage.Left - ToolBar1.Left + Label_AddressImage.Width + Textbox_Address.Width + 150 Then
-                    Textbox_Address.Width = ToolBar1.Width - (Label_AddressImage.Left - ToolBar1.Left) + Label_AddressImage.Width + 150
+                    Textbox_Address.Width = ToolBar1.Width - (Label_AddressImage.Left - ToolBar1.Left) - Label_AddressImage.Width - 150
                 End If
             End If
 
