@@ -66,7 +66,8 @@ Public Class Form_AddFeed
         Me.Terminate_Thread(True)
     End Sub
 
-    ' Function to be run on a separate thread
+    ' Function to be run on a separate thread; it changes the form's controls and shows its messages
+    ' on the form's thread through form.Invoke.
     Public Shared Sub S_GetFeed(ByVal form As Form_AddFeed, ByVal strURL As String, ByVal boolUseAuthentication As Boolean, ByVal strUserName As String, ByVal strPassword As String)
 
         Dim strError As String = ""
@@ -80,47 +81,47 @@ Public Class Form_AddFeed
         ' time out, so the time-out message appears only when boolConnectionOK is True.
         If strError = "wrong url" Then
             Beep()
-            MsgBox("Wrong feed URL", MsgBoxStyle.OKOnly, "RssReader - add new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Wrong feed URL", MsgBoxStyle.OKOnly, "RssReader - add new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
         If boolConnectionOK = False Then
             Beep()
-            MsgBox("Feed not found or connection failed", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Feed not found or connection failed", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
         If strError = "time out" Then
             Beep()
-            MsgBox("Feed connection failed time out", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Feed connection failed time out", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
         ' The import-file cases exit without a beep and without resetting Button_Next's text.
         If strError = "rssreader" Then
-            MsgBox("This is a RssReader import file, open with import option", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("This is a RssReader import file, open with import option", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")))
             Exit Sub
         End If
 
         If strError = "opml" Then
-            MsgBox("This is a OPML import file, open with import option", MsgBoxStyle.Critical, "RssReader - add a new feed failed")
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("This is a OPML import file, open with import option", MsgBoxStyle.Critical, "RssReader - add a new feed failed")))
             Exit Sub
         End If
 
         If strError = "xml error" Then
             Beep()
-            MsgBox("Feed is not a XML (RSS/Atom) document or contains a XML syntax error", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Feed is not a XML (RSS/Atom) document or contains a XML syntax error", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
         If strError = "version error" Then
             Beep()
-            MsgBox("Feed contains an unexpected RSS or Atom version number", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Feed contains an unexpected RSS or Atom version number", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
@@ -129,7 +130,7 @@ Public Class Form_AddFeed
             Dim form_feedFailed As New Form_AddFeedFailed
             form_feedFailed.Label_Error.Text = "Feed is not a RSS or Atom feed"
             form_feedFailed.m_strURL = strURL
-            form_feedFailed.ShowDialog()
+            form.Invoke(New Form_Main.MyEmpty(Sub() form_feedFailed.ShowDialog()))
             Exit Sub
         End If
 
@@ -140,7 +141,7 @@ Public Class Form_AddFeed
             Dim form_feedFailed As New Form_AddFeedFailed
             form_feedFailed.Label_Error.Text = "Feed contains a XML syntax error:" & vbNewLine & vbNewLine & strError
             form_feedFailed.m_strURL = strURL
-            form_feedFailed.ShowDialog()
+            form.Invoke(New Form_Main.MyEmpty(Sub() form_feedFailed.ShowDialog()))
             Exit Sub
         End If
 
@@ -149,7 +150,7 @@ Public Class Form_AddFeed
             Dim form_feedFailed As New Form_AddFeedFailed
             form_feedFailed.Label_Error.Text = "Feed has not a valid RSS or Atom format"
             form_feedFailed.m_strURL = strURL
-            form_feedFailed.ShowDialog()
+            form.Invoke(New Form_Main.MyEmpty(Sub() form_feedFailed.ShowDialog()))
             Exit Sub
         End If
 
@@ -163,23 +164,25 @@ Public Class Form_AddFeed
         ' A result of -1 is reported as a feed with no title.
         If form.Feed.F_Parse("") = -1 Then
             Beep()
-            MsgBox("Feed contains no title", MsgBoxStyle.OKOnly, "RssReader - add new feed failed")
-            form.Button_Next.Text = "&Next"
+            form.Invoke(New Form_Main.MyEmpty(Sub() MsgBox("Feed contains no title", MsgBoxStyle.OKOnly, "RssReader - add new feed failed")))
+            form.Invoke(New Form_Main.MyEmpty(Sub() form.Button_Next.Text = "&Next"))
             Exit Sub
         End If
 
-        form.Label_AddFeedText.Text = "Feed title:"
-        form.TextBox_URL.Text = form.Feed.m_strTitle
-        ' The trailing space makes this text differ from the "&Next" set on every failure path and
-        ' by Back.
-        form.Button_Next.Text = "&Next "
-        form.Button_Back.Enabled = True
-        If boolUseAuthentication = True Then
-            form.GroupBox_authentication.Visible = False
-            ' Heights are the bottom edge of the last visible control plus 40, e.g. Button_Cancel
-            ' 80 + 20 + 40 = 140, or with the group box 108 + 80 + 40 = 228.
-            form.Height = (form.Button_Cancel.Top + form.Button_Cancel.Height) + 40
-        End If
+        form.Invoke(New Form_Main.MyEmpty(Sub()
+            form.Label_AddFeedText.Text = "Feed title:"
+            form.TextBox_URL.Text = form.Feed.m_strTitle
+            ' The trailing space makes this text differ from the "&Next" set on every failure path
+            ' and by Back.
+            form.Button_Next.Text = "&Next "
+            form.Button_Back.Enabled = True
+            If boolUseAuthentication = True Then
+                form.GroupBox_authentication.Visible = False
+                ' Heights are the bottom edge of the last visible control plus 40, e.g.
+                ' Button_Cancel 80 + 20 + 40 = 140, or with the group box 108 + 80 + 40 = 228.
+                form.Height = (form.Button_Cancel.Top + form.Button_Cancel.Height) + 40
+            End If
+        End Sub))
     End Sub
 
     Private m_thread As Thread
@@ -238,7 +241,8 @@ Public Class Form_AddFeed
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        ' Enter triggers whichever of Cancel or Back has focus and otherwise Next.
+        ' Enter triggers whichever of Cancel or Back has focus and otherwise Next; either key is
+        ' then taken, and other keys go on to the usual handling.
         If keyData = Keys.Escape Then
             Button_Cancel.PerformClick()
         ElseIf keyData = Keys.Enter Then
@@ -250,7 +254,10 @@ Public Class Form_AddFeed
             Else
                 Button_Next.PerformClick()
             End If
+        Else
+            Return MyBase.ProcessCmdKey(msg, keyData)
         End If
+        Return True
     End Function
 
     Private Sub ProgressTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProgressTimer.Tick
@@ -270,12 +277,20 @@ Public Class Form_AddFeed
     End Sub
 
     Public Sub ProgressBar_Start()
+        If Me.InvokeRequired Then
+            Me.Invoke(New Form_Main.MyEmpty(AddressOf ProgressBar_Start))
+            Exit Sub
+        End If
         Me.Button_Next.Enabled = False
         Me.Progress.Visible = True
         Me.ProgressTimer.Start()
     End Sub
 
     Public Sub ProgressBar_Finish()
+        If Me.InvokeRequired Then
+            Me.Invoke(New Form_Main.MyEmpty(AddressOf ProgressBar_Finish))
+            Exit Sub
+        End If
         Me.Button_Next.Enabled = True
         Me.Progress.Visible = False
         Me.Progress.Value = 0
@@ -326,6 +341,8 @@ Public Class Form_AddFeed
             ' Exceptions are caught here so none escapes the worker thread.
             Try
                 Form_AddFeed.S_GetFeed(m_form, m_strURL, m_UseAuthentication, m_strUserName, m_strPassword)
+            Catch ex As ThreadAbortException
+                ' Cancel, Back or closing the dialog ended the check: no error to show.
             Catch ex As Exception
                 MsgBox("Can't get feed" + vbCrLf + ex.Message, MsgBoxStyle.Critical)
             End Try

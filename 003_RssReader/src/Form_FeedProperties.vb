@@ -234,31 +234,36 @@ Public Class Form_FeedProperties
 
                 Dim httpStream As IO.Stream = HttpResp.GetResponseStream()
                 If (Not httpStream Is Nothing) Then
-                    form.ImageLabel.Image = New System.Drawing.Bitmap(httpStream)
-                    ' 216 is ImageLabel's width in the designer. A wider logo widens the form, tab
-                    ' control and tab page by the excess; a 300-pixel logo adds 84.
-                    If (form.ImageLabel.Image.Width > 216) Then
-                        form.Width = form.Width + (form.ImageLabel.Image.Width - 216)
+                    ' The logo is read in full, so that the response can be closed; the dialog's
+                    ' controls are changed on its own thread.
+                    Dim logoStream As New IO.MemoryStream
+                    httpStream.CopyTo(logoStream)
+                    HttpResp.Close()
+                    form.Invoke(New Form_Main.MyEmpty(Sub()
+                        form.ImageLabel.Image = New System.Drawing.Bitmap(logoStream)
+                        ' 216 is ImageLabel's width in the designer. A wider logo widens the form,
+                        ' tab control and tab page by the excess; a 300-pixel logo adds 84.
+                        If (form.ImageLabel.Image.Width > 216) Then
+                            form.Width = form.Width + (form.ImageLabel.Image.Width - 216)
 
-                        'Need to change the tabs...
-                        With form.TabControl1
-                            .Width = .Width + (form.ImageLabel.Image.Width - 216)
-                        End With
+                            'Need to change the tabs...
+                            With form.TabControl1
+                                .Width = .Width + (form.ImageLabel.Image.Width - 216)
+                            End With
 
-                        With form.TabPage1
-                            .Width = .Width + (form.ImageLabel.Image.Width - 216)
-                        End With
-                    End If
-                    form.ImageLabel.Width = form.ImageLabel.Image.Width
-                    form.ImageLabel.Height = form.ImageLabel.Image.Height
-                    form.ImageTimer.Enabled = True
+                            With form.TabPage1
+                                .Width = .Width + (form.ImageLabel.Image.Width - 216)
+                            End With
+                        End If
+                        form.ImageLabel.Width = form.ImageLabel.Image.Width
+                        form.ImageLabel.Height = form.ImageLabel.Image.Height
+                        form.ImageTimer.Enabled = True
+                    End Sub))
                 End If
             Catch e As Exception
                 'do nothing
             End Try
         End If
-        form.ImageTimer.Stop()
-        form.ImageTimer.Enabled = False
     End Sub
 
     Private Sub ImageTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageTimer.Tick

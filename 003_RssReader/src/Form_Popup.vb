@@ -96,7 +96,9 @@ Partial Public Class Form_Popup
 
     Private Sub PictureBox_Pinn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_Pinn.Click
         ' Pinning stops the countdown and reloads the full period, so unpinning starts a fresh
-        ' count, e.g. 60 again rather than what was left.
+        ' count, e.g. 60 again rather than what was left. The image shown before is disposed once
+        ' the other one is in place.
+        Dim imagePrevious As Image = PictureBox_Pinn.Image
         If (Not boolPinned) Then
             ' Reads the image from the images folder next to the application on each click; a
             ' missing file throws here.
@@ -118,6 +120,7 @@ Partial Public Class Form_Popup
                 Label_PopupTimer.Text = intSeconds & " seconds left"
             End If
         End If
+        If Not imagePrevious Is Nothing Then imagePrevious.Dispose()
     End Sub
 
     Private Sub PictureBox_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_Close.Click
