@@ -198,6 +198,34 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub Options_ShowsPopupAlwaysKeepsTheStyleSheetOnACancelledBrowseAndOkSavesAll()
+        Dim reg As RssReader.C_RegistryEdit = F_Common("C_RegistryEdit1")
+        S_SaveOptions(reg, {"PopupPeriod", "-1"}, {"CustomStyleSheet", "True"}, {"CustomStyleSheetFile", "/tmp/my.css"})
+        Try
+            F_RunClosingDialogs(Sub()
+                                    Dim options As New Form_Options
+                                    options.Show()
+                                    Assert.Equal("Always", F_Get(options, "ComboBox_PopupPeriod").Text)
+                                    ' The file dialog is cancelled as soon as its loop runs.
+                                    options.BeginInvoke(New Action(Sub()
+                                                                       Dim dialog As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.Modal)
+                                                                       dialog.DialogResult = DialogResult.Cancel
+                                                                       dialog.Close()
+                                                                   End Sub))
+                                    S_Raise(F_Get(options, "Button_Browse"), "OnClick", EventArgs.Empty)
+                                    Assert.Equal("/tmp/my.css", F_Get(options, "TextBox_CustomStyleSheetFile").Text)
+                                    F_Get(options, "CheckBox_BrowserStatus").Checked = False
+                                    F_Get(options, "Button_Ok").PerformClick()
+                                    Assert.Equal("-1", F_Option("PopupPeriod"))
+                                    Assert.Equal("/tmp/my.css", F_Option("CustomStyleSheetFile"))
+                                    Assert.Equal("False", F_Option("BrowserStatus"))
+                                End Sub)
+        Finally
+            S_SaveOptions(reg, {"PopupPeriod", "60"}, {"CustomStyleSheet", "False"}, {"CustomStyleSheetFile", ""}, {"BrowserStatus", "True"})
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FeedMenuGetNewHeadlines_ChecksTheSelectedFeedAndEnablesItsItemsAgain()
         ' The feed now has a third headline; the next request fails.
         Dim strURL As String = "http://127.0.0.1:" & F_Serve(F_FeedXml("News feed", "News", 3, ""), Nothing) & "/news.xml"

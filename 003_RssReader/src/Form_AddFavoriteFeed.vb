@@ -159,29 +159,29 @@ Public Class Form_AddFavoriteFeed
                             Next
                             ' The item count is converted to text implicitly.
                             Label_FeedsFound.Text = ListView_Feeds.Items.Count
-                            FormWait.Hide()
+                            FormWait.Close()
                         Else
-                            FormWait.Hide()
+                            FormWait.Close()
                             MsgBox("Error 5: error reading feed database, wrong data found", MsgBoxStyle.Critical)
                             Me.Close()
                         End If
                     Else
-                        FormWait.Hide()
+                        FormWait.Close()
                         MsgBox("Error 4: can't connect to remote feeds database", MsgBoxStyle.Critical)
                         Me.Close()
                     End If
                 Else
-                    FormWait.Hide()
+                    FormWait.Close()
                     MsgBox("Error 3: error reading server versions database, wrong data found", MsgBoxStyle.Critical)
                     Me.Close()
                 End If
             Else
-                FormWait.Hide()
+                FormWait.Close()
                 MsgBox("Error 2: can't connect to remote server versions database", MsgBoxStyle.Critical)
                 Me.Close()
             End If
         Else
-            FormWait.Hide()
+            FormWait.Close()
             MsgBox("Error 1: can't connect to remote server versions database", MsgBoxStyle.Critical)
             Me.Close()
         End If
@@ -269,7 +269,9 @@ Public Class Form_AddFavoriteFeed
                             ListView_Feeds.Items.Item(intIndex).SubItems(0).Text = "Added"
                         Else
                             ListView_Feeds.Items.Item(intIndex).SubItems(0).Text = "Failed"
+                            boolStart = True
                             ListView_Feeds.Items.Item(intIndex).Checked = False
+                            boolStart = False
                         End If
 
                         ' The loop runs on the UI thread, so the form is repainted to show each
@@ -290,7 +292,7 @@ Public Class Form_AddFavoriteFeed
         Button_UnselectAll.Enabled = True
         ' The guard is cleared even when the add was skipped.
         boolAddStarted = False
-        FormWait.Hide()
+        FormWait.Close()
     End Sub
 
     ''' <summary>
@@ -381,7 +383,7 @@ Public Class Form_AddFavoriteFeed
                         If C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False) = False Then
                             form.Feed.m_bAutoUpdateTitle = C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False)
                         Else
-                            form.Feed.m_bAutoUpdateTitle = False
+                            form.Feed.m_bAutoUpdateTitle = True
                         End If
                         form.Feed.m_nPopup = -1
 
@@ -488,8 +490,8 @@ Public Class Form_AddFavoriteFeed
     End Sub
 
     Private Sub ListView_Feeds_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView_Feeds.ItemCheck
-        ' boolStart is True while code changes check boxes (Load, Select all, Unselect all and
-        ' this handler itself), so those changes skip this logic.
+        ' boolStart is True while code changes check boxes (Load, Select all, Unselect all, Add
+        ' unchecking a failed row and this handler itself), so those changes skip this logic.
         If Not boolStart Then
             boolStart = True
             Dim intItem As Integer

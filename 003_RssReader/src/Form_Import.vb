@@ -154,7 +154,9 @@ Public Class Form_Import
                         ListView_Feeds.Items(intRow).SubItems(0).Text = "Added"
                     Else
                         ListView_Feeds.Items(intRow).SubItems(0).Text = "Failed"
+                        boolStart = True
                         ListView_Feeds.Items(intRow).Checked = False
+                        boolStart = False
                     End If
 
                     Me.Refresh()
@@ -174,7 +176,7 @@ Public Class Form_Import
         Button_UnselectAll.Enabled = True
 
         boolAddFeed = False
-        form_wait.Hide()
+        form_wait.Close()
     End Sub
 
     ''' <summary>
@@ -291,7 +293,7 @@ Public Class Form_Import
                                                             If C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False) = False Then
                                                                 form.Feed.m_bAutoUpdateTitle = C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False)
                                                             Else
-                                                                form.Feed.m_bAutoUpdateTitle = False
+                                                                form.Feed.m_bAutoUpdateTitle = True
                                                             End If
 
                                                             form.Feed.m_nPopup = -1
@@ -515,21 +517,21 @@ Public Class Form_Import
                 If xmldoc.DocumentElement.LocalName.ToLower.Equals("opml") = True Or xmldoc.DocumentElement.LocalName.ToLower.Equals("rssreader") = True Then
                     xmldoc.Save(Application.StartupPath + "\import.xml")
                     S_Getfile(Application.StartupPath + "\import.xml")
-                    form_wait.Hide()
+                    form_wait.Close()
                 Else
-                    form_wait.Hide()
+                    form_wait.Close()
                     MsgBox("Import page is not a RssReader export file or OPML file", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly)
                     ' Close is called from within Load, so the dialog ends before it is shown.
                     Close()
                 End If
             Catch
-                form_wait.Hide()
+                form_wait.Close()
                 MsgBox("Import page is not a RssReader export file or OPML file", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly)
                 Close()
             End Try
 
         Else
-            form_wait.Hide()
+            form_wait.Close()
             MsgBox("Can't connect or find page at remote server", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly)
             Close()
         End If

@@ -187,7 +187,7 @@ Partial Public Class Form_Options
             nstep = 29
             FontPreviewLinks = CType(fntCnv.ConvertFromString(itc, CultureInfo, C_RegistryEdit1.getStringOption("FontPreviewLinks", fntCnv.ConvertToString(itc, CultureInfo, TextBox_PreviewLinks.Font))), Font)
 
-            nStep = DEFAULT_PERIOD
+            nStep = 30
             FontColorPreviewLinks = CType(cc.ConvertFromString(itc, CultureInfo, C_RegistryEdit1.getStringOption("FontColorPreviewLinks", cc.ConvertToString(itc, CultureInfo, TextBox_PreviewLinks.ForeColor))), Color)
 
         Catch ex As Exception

@@ -54,6 +54,7 @@ Partial Public Class Form_Options
     If (keyData = System.Windows.Forms.Keys.Escape) Then
       Button_Cancel.PerformClick()
     End If
+    Return MyBase.ProcessCmdKey(msg, keyData)
 
   End Function
 
@@ -110,10 +111,10 @@ Partial Public Class Form_Options
     Dim i As Integer
     ' This loop uses <= rather than equality, so a positive value picks the first entry that is
     ' not shorter. For example, 12 selects "15 seconds". This works only while the entries stay in
-    ' ascending order.
+    ' ascending order. -1 (Always) selects only its own entry.
     For i = 0 To (ComboBox_PopupPeriod.Items.Count - 1)
       ' A value above 7200 matches no entry, so nothing is selected.
-      If (m_nPopupPeriod <= CType(ComboBox_PopupPeriod.Items(i), UpdateItem).m_nValue) Then
+      If (m_nPopupPeriod <= CType(ComboBox_PopupPeriod.Items(i), UpdateItem).m_nValue And m_nPopupPeriod <> -1) Or m_nPopupPeriod = CType(ComboBox_PopupPeriod.Items(i), UpdateItem).m_nValue Then
         ComboBox_PopupPeriod.SelectedIndex = i
         i = ComboBox_PopupPeriod.Items.Count
       End If

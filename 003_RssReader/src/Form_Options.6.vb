@@ -29,14 +29,15 @@ Partial Public Class Form_Options
     End Sub
 
     ''' <summary>
-    ''' The dialog result is not read, so the text box takes FileName as it stands when the dialog
-    ''' closes.
+    ''' The text box takes the chosen file only when the dialog ends with OK; a cancelled dialog
+    ''' keeps the path set before.
     ''' </summary>
     Private Sub Button_Browse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Browse.Click
         OpenFileDialog_CustomStyleSheetFile.Filter = "Cascading style sheets (*.css) | *.css"
         OpenFileDialog_CustomStyleSheetFile.InitialDirectory = Application.StartupPath & "\HTML\"
-        OpenFileDialog_CustomStyleSheetFile.ShowDialog()
-        TextBox_CustomStyleSheetFile.Text = OpenFileDialog_CustomStyleSheetFile.FileName
+        If OpenFileDialog_CustomStyleSheetFile.ShowDialog() = DialogResult.OK Then
+            TextBox_CustomStyleSheetFile.Text = OpenFileDialog_CustomStyleSheetFile.FileName
+        End If
     End Sub
 
     ''' <summary>
