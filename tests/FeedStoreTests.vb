@@ -4,13 +4,13 @@ Public Class FeedStoreTests
 
     Private Const RSS20 As String = "<?xml version=""1.0""?><rss version=""2.0""><channel><title>Twenty</title><link>http://twenty.example/</link><description>d</description>" &
         "<image><url>http://twenty.example/logo.png</url><link>http://twenty.example/</link><title>Logo</title></image>" &
-        "<item><title>First</title><link>http://twenty.example/1</link><description>one</description></item>" &
-        "<item><title>Second</title><link>http://twenty.example/2</link><description>two</description></item></channel></rss>"
+        "<item><title>First</title><link>http://twenty.example/1</link><description>one</description><pubDate>Mon, 01 Jan 2024 10:00:00 +0100</pubDate></item>" &
+        "<item><title>Second</title><link>http://twenty.example/2</link><description>two</description><pubDate>Wed, 31 Jul 2024 22:00:00 EDT</pubDate></item></channel></rss>"
     Private Const RSS10 As String = "<rdf:RDF xmlns:rdf=""http://www.w3.org/1999/02/22-rdf-syntax-ns#"" xmlns=""http://purl.org/rss/1.0/"">" &
         "<channel rdf:about=""http://ten.example/""><title>Ten</title><link>http://ten.example/</link><description>d</description></channel>" &
         "<item rdf:about=""http://ten.example/1""><title>Ten one</title><link>http://ten.example/1</link><description>one</description></item></rdf:RDF>"
     Private Const ATOM03 As String = "<feed version=""0.3"" xmlns=""http://purl.org/atom/ns#""><title>Atom</title><link rel=""alternate"" type=""text/html"" href=""http://atom.example/""/>" &
-        "<tagline>t</tagline><entry><title>Atom one</title><link rel=""alternate"" type=""text/html"" href=""http://atom.example/1""/><id>a1</id><summary>s</summary></entry></feed>"
+        "<tagline>t</tagline><entry><title>Atom one</title><link type=""text/html"" href=""http://atom.example/1""/><id>a1</id><summary>s</summary></entry></feed>"
 
     Private Shared Function F_Atom(ByVal strURL As String) As RssReader.C_GetFeedData
         Dim data As New RssReader.C_GetFeedFormatAtom010203
@@ -40,6 +40,9 @@ Public Class FeedStoreTests
         Dim feed2 As RssReader.C_GetFeedData = loaded.F_GetFeedWithURL("http://twenty.example/rss")
         Assert.Equal("Twenty", feed2.m_strTitle)
         Assert.Equal({"First", "Second"}, feed2.Cast(Of RssReader.C_Headline).Select(Function(h) h.m_strTitle).ToArray())
+        ' 10:00 +0100 is 09:00 UTC; 22:00 EDT on 31 July is 02:00 UTC on 1 August.
+        Assert.Equal({#1/1/2024 9:00 AM#, #8/1/2024 2:00 AM#}.Select(Function(d) d.ToLocalTime.ToShortDateString & " " & d.ToLocalTime.ToShortTimeString).ToArray(),
+                     feed2.Cast(Of RssReader.C_Headline).Select(Function(h) h.m_strPubDate).ToArray())
         Assert.False(feed2.F_GetHeadlineAt(0).m_bRead)
         Assert.True(feed2.F_GetHeadlineAt(1).m_bRead)
         Assert.False(feed2.F_GetHeadlineAt(0).m_bNew)
@@ -59,6 +62,8 @@ Public Class FeedStoreTests
         Assert.IsType(Of RssReader.C_GetFeedFormatAtom010203)(atom)
         Assert.Equal("0.3", atom.F_GetRelease())
         Assert.Equal("Atom one", atom.F_GetHeadlineAt(0).m_strTitle)
+        ' Its link has no rel, which means the alternate link.
+        Assert.Equal({"http://atom.example/1", "s"}, {atom.F_GetHeadlineAt(0).m_strURL, atom.F_GetHeadlineAt(0).m_strDescription})
 
         ' A missing file is the first run: nothing is loaded and no message is shown.
         Assert.False(New RssReader.C_FeedEdit().F_LoadXMLFeedList(Path.Combine(F_NewFolder(), "storage.xml")))
@@ -157,11 +162,19 @@ Public Class FeedStoreTests
     Public Sub Overview_ListsTheHeadlinesOfEveryFeed()
         S_CopyProgram(Application.StartupPath, False)
         Dim store As New RssReader.C_FeedEdit
-        store.F_AddFeed(F_Feed(New RssReader.C_GetFeedData, RSS20, "http://twenty.example/overview"))
+        Dim feed As RssReader.C_GetFeedData = F_Feed(New RssReader.C_GetFeedData, RSS20, "http://twenty.example/overview")
+        ' Fetched yesterday: the date filter "Last 48 hours" keeps it.
+        feed.F_GetHeadlineAt(1).m_strDate = CStr(Now.AddDays(-1))
+        store.F_AddFeed(feed)
         store.F_AddFeed(F_Group("Overview group", "desc of Overview group", F_Atom("http://atom.example/overview")))
+        store.F_AddFeed(F_NewFeed("http://tj.example/overview", "Tom &amp; Jerry", "Is 5 &lt; 6", 1, "tj"))
+        Dim filter As Reflection.FieldInfo = GetType(RssReader.Form_Main).Assembly.GetType("RssReader.Common").GetField("intDateFilterMin")
+        filter.SetValue(Nothing, 2880)
         Assert.True(store.F_MyFeedUpdateHTMLfile())
+        filter.SetValue(Nothing, 0)
         Dim strPage As String = File.ReadAllText(store.F_MyFeedsHTMLfile())
-        For Each strTitle As String In {"First", "Second", "Atom one"}
+        ' Titles are shown as text.
+        For Each strTitle As String In {"First", "Second", "Atom one", "Tom &amp; Jerry", "Is 5 &lt; 6 1"}
             Assert.Contains(strTitle, strPage)
         Next
         File.Delete(store.F_MyFeedsHTMLfile())

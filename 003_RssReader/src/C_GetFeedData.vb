@@ -502,10 +502,10 @@ Public Class C_GetFeedData
         Dim strTimeperiod As String
         Dim strKeywordText As String
         Dim nTimeComparer As Integer
+        Dim sw As IO.TextWriter = Nothing
 
         Try
 
-            Dim sw As IO.TextWriter
             sw = System.IO.File.CreateText(F_GetHTMLfile())
             C_Headline.S_WriteHeaderToHTML(sw, m_strTitle)
             Select Case intTypeFilter
@@ -521,8 +521,8 @@ Public Class C_GetFeedData
                     strImportantType = "read "
             End Select
             ' This is only the label text. For example, 120 gives "last 2 hours " and 30 gives
-            ' "last 30 minutes ".
-            If Me.m_nDateFilterMin = 0 Then strTimeperiod = "all " Else If Me.m_nDateFilterMin = 1 Then strTimeperiod = "today " Else If Me.m_nDateFilterMin = 60 Then strTimeperiod = "last hour " Else If Me.m_nDateFilterMin < 60 Then strTimeperiod = "last " & CStr(Me.m_nDateFilterMin) & " minutes " Else strTimeperiod = "last " & CStr(Me.m_nDateFilterMin / 60) & " hours "
+            ' "last 30 minutes "; 0 or less (no time filter) gives "all ".
+            If Me.m_nDateFilterMin <= 0 Then strTimeperiod = "all " Else If Me.m_nDateFilterMin = 1 Then strTimeperiod = "today " Else If Me.m_nDateFilterMin = 60 Then strTimeperiod = "last hour " Else If Me.m_nDateFilterMin < 60 Then strTimeperiod = "last " & CStr(Me.m_nDateFilterMin) & " minutes " Else strTimeperiod = "last " & CStr(Me.m_nDateFilterMin / 60) & " hours "
 
             nTimeComparer = Me.m_nDateFilterMin
             If nTimeComparer = 1 Then nTimeComparer = CInt(DateDiff(DateInterval.Minute, New Date(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now)), Now()))
@@ -599,6 +599,7 @@ Public Class C_GetFeedData
             sw.Close()
         Catch ex As Exception
             Dim strError As String = ""
+            If sw IsNot Nothing Then sw.Close()
         End Try
 
         Return blnSuccess
@@ -772,9 +773,9 @@ Public Class C_GetFeedData
     Public Function F_GetTodayHeadlines(ByVal intDateFilter As Integer) As ArrayList
         Dim arHeadlines As New ArrayList
         For Each Headline As C_Headline In Me
-            ' A filter of 0 returns all headlines; otherwise only those dated today are returned.
-            ' A date that cannot be parsed throws to the caller.
-            If (intDateFilter = 0) Or (CDate(Headline.m_strDate).ToShortDateString = Now.ToShortDateString) Then
+            ' The filter 1 (today) returns only the headlines dated today; any other returns all,
+            ' for the caller's minutes to filter. A date that cannot be parsed throws to the caller.
+            If (intDateFilter <> 1) Or (CDate(Headline.m_strDate).ToShortDateString = Now.ToShortDateString) Then
                 arHeadlines.Add(Headline)
             End If
         Next

@@ -46,6 +46,7 @@ Public Class C_GetFeedFormat20b1
 			End If
 			m_strLastUpdate = Now
 		Catch ex As Exception
+			F_Parse = -1
 		End Try
 	End Function
 End Class

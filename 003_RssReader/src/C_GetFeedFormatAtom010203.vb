@@ -69,7 +69,7 @@ Public Class C_GetFeedFormatAtom010203
                     m_strLanguage = HttpUtility.HtmlDecode(nodeLang.InnerText)
                 End If
 
-                Dim nodeWebMaster As XmlNode = m_doc.SelectSingleNode("//feed/author/name", nsmgr)
+                Dim nodeWebMaster As XmlNode = m_doc.SelectSingleNode("//feed:feed/feed:author/feed:name", nsmgr)
                 If nodeWebMaster Is Nothing Then
                     m_strWebMaster = ""
                 Else
@@ -93,6 +93,7 @@ Public Class C_GetFeedFormatAtom010203
                 m_strLastUpdate = Now
             End If
         Catch ex As Exception
+            F_Parse = -1
         End Try
     End Function
 End Class

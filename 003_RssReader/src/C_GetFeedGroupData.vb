@@ -37,9 +37,11 @@ Public Class C_GetFeedGroupData
     End Sub
 
     Public Overrides Function F_MarkAllOld(Optional ByVal bOld As Boolean = True) As Int32
+        Dim nResult As Int32 = 0
         For Each dataChilds As C_GetFeedData In m_childs.Values
-            dataChilds.F_MarkAllOld(bOld)
+            nResult += dataChilds.F_MarkAllOld(bOld)
         Next
+        Return nResult
     End Function
 
     Public Overrides Function F_GetFeedURL() As String
@@ -107,6 +109,7 @@ Public Class C_GetFeedGroupData
     Public Function F_GroupUpdateHTMLfile() As Boolean
         Dim bResult As Boolean = False
         Dim nCountHeaders As Int32
+        Dim txtWriter As TextWriter = Nothing
         Try
             nCountHeaders = 0
             Dim bFirstFeed, bFilterSkip As Boolean
@@ -124,7 +127,7 @@ Public Class C_GetFeedGroupData
             enumSorted = sldata.Values.GetEnumerator
             bFirstFeed = True
 
-            Dim txtWriter As TextWriter = File.CreateText(F_GetHTMLfile(False))
+            txtWriter = File.CreateText(F_GetHTMLfile(False))
             Dim strFilterTitel1, strFilterTitel2, strFilter As String
             Select Case Common.intTypeFilter
                 Case 0 'No filter
@@ -138,7 +141,7 @@ Public Class C_GetFeedGroupData
                 Case 4 'Read headlines
                     strFilterTitel2 = "read "
             End Select
-            If m_nDateFilterMin = 0 Then
+            If m_nDateFilterMin <= 0 Then
                 strFilterTitel1 = "all "
             Else
                 If m_nDateFilterMin = 1 Then
@@ -266,6 +269,7 @@ Public Class C_GetFeedGroupData
             txtWriter.Close()
         Catch ex As Exception
             Dim strError As String = ""
+            If txtWriter IsNot Nothing Then txtWriter.Close()
         End Try
         Return bResult
     End Function

@@ -104,7 +104,7 @@ Public Class C_Headline
                     Else
                         Dim nodes As XmlNodeList = node.SelectNodes("feed:link", nsMgr)
                         For i As Integer = 0 To nodes.Count - 1
-                            If nodes(i).Attributes.GetNamedItem("rel").InnerText = "alternate" Then
+                            If nodes(i).Attributes.GetNamedItem("rel") Is Nothing OrElse nodes(i).Attributes.GetNamedItem("rel").InnerText = "alternate" Then
                                 m_strURL = HttpUtility.HtmlDecode(nodes(i).Attributes.GetNamedItem("href").InnerText)
                                 i = nodes.Count
                             End If
@@ -235,7 +235,7 @@ Public Class C_Headline
                 Try
                     If InStr(Len(m_strPubDate) - 5, m_strPubDate, ":", CompareMethod.Text) = 0 Then
                         If Right(m_strPubDate, 1) = "0" Then
-                            nHours = CInt(Mid(m_strPubDate, Len(m_strPubDate) - 4, 2))
+                            nHours = CInt(Mid(m_strPubDate, Len(m_strPubDate) - 3, 2))
                             If InStr(m_strPubDate, "-", CompareMethod.Text) > 0 Then
                                 nHours *= -1
                             End If
@@ -251,7 +251,7 @@ Public Class C_Headline
             If IsDate(m_strPubDate) Then
                 strDateTime = m_strPubDate
                 If bOffset Then
-                    strDateTime.AddHours(nHours)
+                    strDateTime = strDateTime.AddHours(-nHours)
                 End If
                 m_strPubDate = strDateTime.ToShortDateString & " " & strDateTime.ToShortTimeString
             Else
@@ -322,6 +322,7 @@ Public Class C_Headline
             End If
 
         Catch ex As Exception
+            m_strTitle = ""
         End Try
 
     End Sub
@@ -343,98 +344,88 @@ Public Class C_Headline
                     Case "est"
                         nHours = 5
                     Case "edt"
-                        nHours = 5
+                        nHours = 4
                     Case "cst"
                         nHours = 6
                     Case "cdt"
-                        nHours = 6
+                        nHours = 5
                     Case "mst"
                         nHours = 7
                     Case "mdt"
-                        nHours = 7
+                        nHours = 6
                     Case "pst"
                         nHours = 8
                     Case "pdt"
-                        nHours = 8
+                        nHours = 7
                 End Select
 
                 strDate = Left(strDate, 26) & "GMT"
 
+                ' The US zones are behind GMT, so their hours are added; past midnight the date
+                ' moves on by one day.
                 Dim nHoursNew As Integer = CInt(Val(Mid(strDate, 18, 2)))
-                If nHoursNew > nHours - 1 Then
-                    strDate = Left(strDate, 17) & String.Format("{0:D2}", nHoursNew - nHours) & Right(strDate, 10)
+                If nHoursNew + nHours < 24 Then
+                    strDate = Left(strDate, 17) & String.Format("{0:D2}", nHoursNew + nHours) & Right(strDate, 10)
                 Else
                     Dim strDayName As String = Left(strDate, 3)
                     Select Case strDayName.ToLower
                         Case "mon"
-                            strDayName = "Sun"
-                        Case "tue"
-                            strDayName = "Mon"
-                        Case "wed"
                             strDayName = "Tue"
-                        Case "thu"
+                        Case "tue"
                             strDayName = "Wed"
-                        Case "fri"
+                        Case "wed"
                             strDayName = "Thu"
-                        Case "sat"
+                        Case "thu"
                             strDayName = "Fri"
-                        Case "sun"
+                        Case "fri"
                             strDayName = "Sat"
+                        Case "sat"
+                            strDayName = "Sun"
+                        Case "sun"
+                            strDayName = "Mon"
                     End Select
 
                     strDate = strDayName & Right(strDate, 26)
-                    strDate = Left(strDate, 17) & String.Format("{0:D2}", 24 - (nHoursNew - nHours) * -1) & Right(strDate, 10)
+                    strDate = Left(strDate, 17) & String.Format("{0:D2}", nHoursNew + nHours - 24) & Right(strDate, 10)
 
                     Dim nDayNew As Integer = CInt(Val(Mid(strDate, 6, 2)))
-                    If nDayNew > 1 Then
-                        strDate = Left(strDate, 5) & String.Format("{0:D2}", nDayNew - 1) & Right(strDate, 22)
+                    Dim nMonth As Integer = InStr("JanFebMarAprMayJunJulAugSepOctNovDec", Mid(strDate, 9, 3), CompareMethod.Text) \ 3 + 1
+                    If nDayNew < Date.DaysInMonth(CInt(Val(Mid(strDate, 13, 4))), nMonth) Then
+                        strDate = Left(strDate, 5) & String.Format("{0:D2}", nDayNew + 1) & Right(strDate, 22)
                     Else
                         Dim strMonthName As String = Mid(strDate, 9, 3)
-                        Dim strMonthNumberNew As String
-                        If strMonthName.ToLower = "jan" Then
+                        If strMonthName.ToLower = "dec" Then
                             Dim nYearNew As Integer = CInt(Val(Mid(strDate, 13, 4)))
-                            strDate = Left(strDate, 12) & (nYearNew - 1) & Right(strDate, 13)
+                            strDate = Left(strDate, 12) & (nYearNew + 1) & Right(strDate, 13)
                         End If
                         Select Case strMonthName.ToLower
                             Case "jan"
-                                strMonthName = "Dec"
-                                strMonthNumberNew = "31"
-                            Case "feb"
-                                strMonthName = "Jan"
-                                strMonthNumberNew = "31"
-                            Case "mar"
                                 strMonthName = "Feb"
-                                strMonthNumberNew = "28"
-                            Case "apr"
+                            Case "feb"
                                 strMonthName = "Mar"
-                                strMonthNumberNew = "31"
-                            Case "may"
+                            Case "mar"
                                 strMonthName = "Apr"
-                                strMonthNumberNew = "30"
-                            Case "jun"
+                            Case "apr"
                                 strMonthName = "May"
-                                strMonthNumberNew = "31"
-                            Case "jul"
+                            Case "may"
                                 strMonthName = "Jun"
-                                strMonthNumberNew = "30"
-                            Case "aug"
+                            Case "jun"
                                 strMonthName = "Jul"
-                                strMonthNumberNew = "31"
-                            Case "sep"
+                            Case "jul"
                                 strMonthName = "Aug"
-                                strMonthNumberNew = "31"
-                            Case "oct"
+                            Case "aug"
                                 strMonthName = "Sep"
-                                strMonthNumberNew = "30"
-                            Case "nov"
+                            Case "sep"
                                 strMonthName = "Oct"
-                                strMonthNumberNew = "31"
-                            Case "dec"
+                            Case "oct"
                                 strMonthName = "Nov"
-                                strMonthNumberNew = "30"
+                            Case "nov"
+                                strMonthName = "Dec"
+                            Case "dec"
+                                strMonthName = "Jan"
                         End Select
 
-                        strDate = Left(strDate, 5) & strMonthNumberNew & Right(strDate, 22)
+                        strDate = Left(strDate, 5) & "01" & Right(strDate, 22)
                         strDate = Left(strDate, 8) & strMonthName & Right(strDate, 18)
 
                     End If
@@ -535,10 +526,11 @@ Public Class C_Headline
     Public Function F_HeadlineUpdateHTMLfile(ByVal strFeedTitle As String, ByVal strImageUrl As String, ByVal strImageLink As String, ByVal strImageTitle As String) As Boolean
 
         Dim bOK As Boolean = False
+        Dim f As TextWriter = Nothing
 
         Try
 
-            Dim f As TextWriter = File.CreateText(F_HeadlineGetHTMLfile)
+            f = File.CreateText(F_HeadlineGetHTMLfile)
 
             S_WriteHeaderToHTML(f, m_strTitle.Replace("&apos;", "'"))
             S_WriteFeedTitleToHTML(f, strFeedTitle, strImageUrl, strImageLink, strImageTitle)
@@ -557,6 +549,7 @@ Public Class C_Headline
 
         Catch ex As Exception
             Dim strError As String = ""
+            If f IsNot Nothing Then f.Close()
         End Try
 
         Return bOK
@@ -568,8 +561,10 @@ Public Class C_Headline
 #Region " S_WriteHeaderToHTML "
 
     Shared Sub S_WriteHeaderToHTML(ByVal f As TextWriter, ByVal strTitle As String)
-        f.WriteLine("<html><head><title>" & strTitle & "</title>")
+        f.WriteLine("<html><head><title>" & HttpUtility.HtmlEncode(strTitle) & "</title>")
         f.WriteLine("<meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""/>")
+        ' Descriptions are shown as the HTML they are; the page runs no script of theirs.
+        f.WriteLine("<meta http-equiv=""Content-Security-Policy"" content=""script-src 'none'; object-src 'none'""/>")
         f.WriteLine("<link type=""text/css"" rel=""stylesheet"" href=""default.css"">")
         f.WriteLine("</head><body>")
     End Sub
@@ -579,7 +574,7 @@ Public Class C_Headline
 #Region " S_WriteFeedTitleToHTML "
 
     Shared Sub S_WriteFeedTitleToHTML(ByVal f As TextWriter, ByVal strFeedTitle As String, ByVal strImageURL As String, ByVal strImageLink As String, ByVal strImageTitle As String)
-        f.WriteLine("<div class=""feed""><div class=""feedtitle"">" & strFeedTitle & "</div>")
+        f.WriteLine("<div class=""feed""><div class=""feedtitle"">" & HttpUtility.HtmlEncode(strFeedTitle) & "</div>")
 
         If strImageURL.Length > 0 Then
             f.WriteLine("<div class=""feedimage""><a href=""" & HttpUtility.HtmlAttributeEncode(strImageLink) & """><img src=""" & HttpUtility.HtmlAttributeEncode(strImageURL) & """ border=""0"" alt=""" & HttpUtility.HtmlAttributeEncode(strImageTitle) & """></a></div>")
@@ -599,7 +594,8 @@ Public Class C_Headline
             strByString = "by " & HttpUtility.HtmlEncode(strAuthor) & " on "
         End If
 
-        f.WriteLine("<div class=""headline""><div class=""headlinetitle"">" & strHeadlineTitle & "</div>")
+        ' A title may keep entities, which the headline list shows decoded: here too, as text.
+        f.WriteLine("<div class=""headline""><div class=""headlinetitle"">" & HttpUtility.HtmlEncode(HttpUtility.HtmlDecode(strHeadlineTitle)) & "</div>")
         f.WriteLine("<div class=""headlinedescription"">" & Trim(strHeadlineDescription) & "&nbsp<span class=""headlinedetails"">" & strByString & strDate & "</span></div>")
 
         If strHeadlineUrl.Length > 0 Then
