@@ -244,6 +244,33 @@ Public Class HandlerTests
                                 F_Get(form, "MenuItem_F_GetNewFeedHeadlines").PerformClick()
                                 S_Join(form, "m_tw2")
                                 Assert.Equal(F_Common("FontColorFeedsFailed"), form.F_Feeds_GetTreeNode(strURL).ForeColor)
+                                ' With My feeds selected there is no feed to check, and the check (the
+                                ' worker's body, here on this thread) ends without an error.
+                                Dim tree As TreeView = F_Get(form, "TreeView_Feeds")
+                                tree.SelectedNode = tree.Nodes(0)
+                                Form_Main.S_GetNewFeedHeadlines(form)
+                                Assert.True(CBool(F_Get(form, "MenuItem_F_GetNewFeedHeadlines").Enabled))
+                                form.Dispose()
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FeedMenuGetNewHeadlines_OnAGroupPopsUpTheNewHeadlinesOfEachFeed()
+        ' The first feed that the group's check takes has a second headline, the last one none new.
+        Dim strFirst As String = "?"
+        Dim strURL As String = "http://127.0.0.1:" & F_Serve(Function(strPath, n) F_FeedXml("Feed", strPath, If(strFirst.EndsWith(strPath), 2, 1), strPath))
+        F_RunClosingDialogs(Sub()
+                                Dim form As Form_Main = F_StartReader({F_Group("Group", "", F_NewFeed(strURL & "/a.xml", "A", "/a.xml", 1, "/a.xml"),
+                                                                                      F_NewFeed(strURL & "/b.xml", "B", "/b.xml", 1, "/b.xml"))},
+                                                                      {"Sound", "2"}, {"ShowPopupG", "False"})
+                                strFirst = CType(Form_Main.F_Feeds_GetFeed("Group"), C_GetFeedGroupData).m_childs.Keys.Cast(Of String)().First()
+                                S_MouseDown(form, form.F_Feeds_GetTreeNode("Group"), MouseButtons.Left)
+                                F_Get(form, "MenuItem_F_GetNewFeedHeadlines").PerformClick()
+                                S_Join(form, "m_tw2")
+                                Dim popup As ListBox = F_Get(F_Common("FormPopup"), "ListBox_NewHeadlines")
+                                Assert.Equal({strFirst.Substring(strURL.Length) & " 2"}, popup.Items.Cast(Of C_Headline)().Select(Function(h) h.m_strTitle).ToArray())
+                                ' The group stays shown as a group.
+                                Assert.Equal({"No feed selected"}, F_Titles(form))
                                 form.Dispose()
                             End Sub)
     End Sub

@@ -19,6 +19,7 @@ Public Module TestUtil
                                                    failure = ex
                                                Finally
                                                    closer.Stop()
+                                                   BeforeClose = Nothing
                                                End Try
                                            End Sub)
         worker.SetApartmentState(Threading.ApartmentState.STA)
@@ -29,10 +30,14 @@ Public Module TestUtil
 
     Public Property ClosedDialogs As New List(Of String)
 
+    ' Given each modal form before the closer closes it, to fill in what a user enters there.
+    Public Property BeforeClose As Action(Of Form)
+
     Private Sub S_CloseModalForms()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal Then
                 ClosedDialogs.Add(f.Text)
+                If BeforeClose IsNot Nothing Then BeforeClose.Invoke(f)
                 f.DialogResult = DialogResult.OK
                 f.Close()
             End If

@@ -378,7 +378,7 @@ Partial Public Class Form_Main
             If Common.C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False) = False Then
                 Form.Feed.m_bAutoUpdateTitle = Common.C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False)
             Else
-                Form.Feed.m_bAutoUpdateTitle = False
+                Form.Feed.m_bAutoUpdateTitle = True
             End If
             ' -1 makes the new feed follow the global "ShowPopup" option when pop-ups are decided.
             Form.Feed.m_nPopup = -1

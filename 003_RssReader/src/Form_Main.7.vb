@@ -326,9 +326,7 @@ Partial Public Class Form_Main
     Private Sub S_System_InitRegistry()
         Try
             Dim RegistryKey As Microsoft.Win32.RegistryKey
-            RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software")
-            RegistryKey = RegistryKey.CreateSubKey("Gartelor")
-            RegistryKey = RegistryKey.CreateSubKey("RssReader")
+            RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Gartelor\RssReader")
             If Not RegistryKey Is Nothing Then
                 ' "First" is read with True as default, so a missing or "True" value counts as a
                 ' first run. It is only written here when absent, so these first-run steps repeat
@@ -439,15 +437,17 @@ Partial Public Class Form_Main
             If CStr(RegistryKey.GetValue("First", "")).Length = 0 Then
                 RegistryKey.SetValue("First", True)
             End If
+            RegistryKey.Close()
 
             'de shdocvw.dll installeren.
             Dim file As String = System.Windows.Forms.Application.StartupPath + "\shdocvw.dll"
 
-            ' A shdocvw.dll found next to the executable is registered silently and then deleted,
-            ' so this runs once per copy of the file. Failures are ignored so startup continues.
+            ' A shdocvw.dll found next to the executable is registered silently by its full path and
+            ' deleted once that has ended, so this runs once per copy of the file. Failures are
+            ' ignored so startup continues.
             If System.IO.File.Exists(file) Then
                 Try
-                    Process.Start("regsvr32", "/s shdocvw.dll")
+                    Process.Start("regsvr32", "/s """ & file & """").WaitForExit()
                     System.IO.File.Delete(file)
                 Catch ex As Exception
                 End Try

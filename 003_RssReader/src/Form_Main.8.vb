@@ -310,9 +310,7 @@ Partial Public Class Form_Main
 
 			'Second we save rssreader path.
 			Dim Registry As Microsoft.Win32.RegistryKey
-			Registry = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software")
-			Registry = Registry.CreateSubKey("Gartelor")
-			Registry = Registry.CreateSubKey("RssReaderPath")
+			Registry = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Gartelor\RssReaderPath")
 			Registry.SetValue("Path", Application.StartupPath)
 			Registry.Close()
 
@@ -362,6 +360,7 @@ Partial Public Class Form_Main
 			WriterStream.Flush()
 			WebRespStream.Close()
 			WriterStream.Close()
+			WebResponsePage.Close()
 
 			If File.Exists(Application.StartupPath & "\InstallStarter.exe") Then
 				Dim psiSetupInfo As New ProcessStartInfo(IO.Path.Combine(Application.StartupPath, "InstallStarter.exe"), strTempPath)
@@ -379,7 +378,7 @@ Partial Public Class Form_Main
 		Try
 			Dim VersionReleaseReal As String
 			Dim VersionRelease As String = F_System_CheckForUpgrade(VersionReleaseReal, bCheckRegistry)
-			If VersionRelease.Length > 0 And (VersionRelease > Application.ProductVersion) Then
+			If VersionRelease.Length > 0 AndAlso (New Version(VersionRelease) > New Version(Application.ProductVersion)) Then
 				Dim FormUpdate As New Form_CheckForUpdates()
 				FormUpdate.lblCurRelease.Text = Application.ProductVersion
 				FormUpdate.lblNextRelease.Text = VersionRelease
@@ -576,6 +575,8 @@ Partial Public Class Form_Main
 		Dim FeedData As C_GetFeedData = form.F_Feeds_GetSelectedFeed()
 		Dim MyI As Integer
 		Dim MyI2 As Integer
+		' MyI3 sums the new headlines of every feed checked, so that a group reports them all.
+		Dim MyI3 As Integer
 		If Not FeedData Is Nothing Then
 			Dim HashTableFeeds As Hashtable
 			If TypeOf FeedData Is C_GetFeedGroupData Then
@@ -596,6 +597,7 @@ Partial Public Class Form_Main
 					MyI2 = MyI2 + FeedData.F_MarkAllOld(True)
 					MyI = FeedData.F_Parse(strLastLink)
 					If MyI > 0 Then
+						MyI3 = MyI3 + MyI
 						FeedData.F_FeedUpdateHTMLfile()
 						Dim intMode As Integer
 						intMode = FeedData.m_nPopup
@@ -616,6 +618,7 @@ Partial Public Class Form_Main
 					End If
 				End If
 			Loop
+			If MyI3 > 0 Then MyI = MyI3
 		End If
 
 		FeedData = form.F_Feeds_GetSelectedFeed()
@@ -648,7 +651,7 @@ Partial Public Class Form_Main
 			form.boolSaveFeedData = False
 			C_FeedEdit1.F_SaveFeedData(F_System_GetStoragePath())
 
-			form.S_Headlines_LoadHeadlinesList(FeedData, False)
+			form.S_Headlines_LoadHeadlinesList(form.F_Feeds_GetSelectedFeed(), False)
 
 		End If
 
@@ -679,7 +682,7 @@ Partial Public Class Form_Main
 			form.StatusText.Text = "Finished " & CStr(MyI) & " new headlines found"
 		End If
 
-		form.arraylistHistory.Add(CStr(Now()) & " - Finished manual feed (" & FeedData.m_strTitle & ") new headlines check")
+		If Not FeedData Is Nothing Then form.arraylistHistory.Add(CStr(Now()) & " - Finished manual feed (" & FeedData.m_strTitle & ") new headlines check")
 
 		S_System_FlushMemory()
 
