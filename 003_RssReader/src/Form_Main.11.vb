@@ -372,8 +372,8 @@ Partial Public Class Form_Main
     Private Sub MenuItem_F_ValidateFeed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_F_ValidateFeed.Click
         If TreeView_Feeds.SelectedNode.Tag.ToLower.StartsWith("http://") Then
 
-            ' The tag is appended to the query string as it is.
-            S_System_OpenInBrowser("http://www.feedvalidator.org/check?url=" & CType(TreeView_Feeds.SelectedNode.Tag, String))
+            ' The tag is appended, escaped, as the url query value.
+            S_System_OpenInBrowser("http://www.feedvalidator.org/check?url=" & Uri.EscapeDataString(CType(TreeView_Feeds.SelectedNode.Tag, String)))
         End If
     End Sub
     Private Sub MenuItem_F_Properties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_F_Properties.Click
