@@ -339,7 +339,7 @@ Partial Public Class Form_Main
                     If Runreg Is Nothing Then
                         Dim Microsoftreg As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\", True)
                         If Not Microsoftreg Is Nothing Then
-                            Microsoftreg.CreateSubKey("Run")
+                            Microsoftreg.CreateSubKey("Run").Close()
                             Microsoftreg.Close()
                             Runreg = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
                         End If

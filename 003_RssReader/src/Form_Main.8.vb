@@ -302,6 +302,7 @@ Partial Public Class Form_Main
 
 
 	Private Shared Sub S_System_StartUpgrade(ByRef form As Form_Main, ByVal strLink As String)
+		Dim WebResponsePage As System.Net.HttpWebResponse = Nothing, WriterStream As System.IO.Stream = Nothing
 		Try
 
 			'First we save rssreader.rss.dat.
@@ -326,11 +327,11 @@ Partial Public Class Form_Main
 				WebRequestPage.Headers.Add("Cache-Control", "no-cache")
 				WebRequestPage.Headers.Add("Pragma", "no-cache")
 			End If
-			Dim WebResponsePage As System.Net.HttpWebResponse = CType(WebRequestPage.GetResponse(), System.Net.HttpWebResponse)
+			WebResponsePage = CType(WebRequestPage.GetResponse(), System.Net.HttpWebResponse)
 
 			Dim WebRespStream As System.IO.Stream = WebResponsePage.GetResponseStream()
 
-			Dim WriterStream As System.IO.Stream = File.Create(strTempPath)
+			WriterStream = File.Create(strTempPath)
 
 			Dim lngContentLength As Long = WebResponsePage.ContentLength
 			Dim lngFileLength As Long = CInt(IIf((lngContentLength > 0), lngContentLength, 1))
@@ -370,6 +371,9 @@ Partial Public Class Form_Main
 				MsgBox("File " & Application.StartupPath & "\InstallStarter.exe is missing", MsgBoxStyle.Critical)
 			End If
 		Catch ex As Exception
+			' A failed download closes the file and the response.
+			If Not WriterStream Is Nothing Then WriterStream.Close()
+			If Not WebResponsePage Is Nothing Then WebResponsePage.Close()
 			MsgBox("Update failed. Try to do it manually" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical, "RssReader - update")
 		End Try
 	End Sub
