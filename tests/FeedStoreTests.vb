@@ -90,7 +90,7 @@ Public Class FeedStoreTests
         Dim crypto As New RssReader.C_Crypto
         Assert.Equal("", crypto.F_Encrypt(""))
         Assert.Equal("", crypto.F_Decrypt(""))
-        ' Form_Main.8.vb takes a stored proxy password without "%" for plain text.
+        ' Form_Main.SettingsAndUpdates.vb takes a stored proxy password without "%" for plain text.
         Assert.Contains("%", crypto.F_Encrypt("a"))
     End Sub
 

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Turns a stored password (a feed's in storage.xml, the proxy's in the registry) into text that
 ''' is safe in XML and in the registry, and back. Each UTF-8 byte becomes "%" and two hex digits,
-''' so every non-empty result holds a "%" (Form_Main.8.vb treats a stored password without one as
+''' so every non-empty result holds a "%" (Form_Main.SettingsAndUpdates.vb treats a stored password without one as
 ''' plain text) and "" stays "". This is an encoding, not a cipher.
 ''' </summary>
 Public Class C_Crypto

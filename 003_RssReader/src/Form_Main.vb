@@ -1,5 +1,33 @@
+#Region " Imports "
+
+Imports System
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports Microsoft.VisualBasic
+Imports System.Threading
+Imports Microsoft.Win32
+Imports System.Web.HttpUtility
+Imports System.Security.Permissions
+Imports mshtml
+Imports System.Drawing.Printing
+
+#End Region
+
 Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
+
+#Region " SortHeadlinesTreeView "
+
+#End Region
+
+#Region " Define the menu and toolbar "
+
+#End Region
+
+#Region " Instantiate the headlines sort method and the feed filter "
+
+#End Region
+
 
     ''' <summary>
     ''' Assigning a new object to a WithEvents field detaches its Handles-clause handlers from the

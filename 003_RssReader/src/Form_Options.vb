@@ -164,6 +164,8 @@ Partial Public Class Form_Options
     Private components As System.ComponentModel.IContainer
 #End Region
 
+#Region "Windows Form Designer generated code "
+
     ''' <summary>
     ''' Controls declared above are Nothing until InitializeComponent runs. Nothing in the
     ''' constructor may touch them before that call.
@@ -189,5 +191,7 @@ Partial Public Class Form_Options
         ' resources and child controls, even on the finalizer path.
         MyBase.Dispose(disposing)
     End Sub
+
+#End Region
 
 End Class
