@@ -2,7 +2,7 @@ Imports InstallStarter.Utils
 
 Imports System.Diagnostics
 Imports System.IO
-imports Microsoft.Win32
+Imports Microsoft.Win32
 
 	
 Public Enum ArchTypeEnum
@@ -60,11 +60,9 @@ Public Class Utils
 		End If
 		
 		Dim i As Integer
-		Dim innerPackFilename As String
 		For i = 0 To res.Count - 1
 			If IsArchive(res(i), archType) Then
-				innerPackFilename = res(i)
-				UnPack(innerPackFilename, unpackTo, archType, result)
+				UnPack(res(i), unpackTo, archType, result)
 			Else
 				result.Add(res(i))
 			End If
@@ -154,9 +152,6 @@ Public Class Utils
 			oneFile.Close()
 			inb.Close()
 		End Try
-		
-		oneFile.Close()
-		inb.Close()
 		
 		Dim result As New Collections.Specialized.StringCollection()
 		result.Add(filename)
@@ -286,18 +281,18 @@ Public Class Starter
 				exePath = exePath + "/RssReader.exe"
 			End If
 			Dim i As Integer
-			Dim args2 As String
+			Dim msiArgs As String
 			
-			Dim oProcess As New Process()
+			Dim oProcess As Process
 			Try
 				oProcess = New Process()
-				args2 = "/x{626639DD-5D0D-4787-9192-568C6C808AC6} /q REBOOT=ReallySuppress"
-				oProcess.StartInfo = new ProcessStartInfo("MsiExec.exe", args2)
+				msiArgs = "/x{626639DD-5D0D-4787-9192-568C6C808AC6} /q REBOOT=ReallySuppress"
+				oProcess.StartInfo = New ProcessStartInfo("MsiExec.exe", msiArgs)
 				oProcess.Start()
 				oProcess.WaitForExit()
 				oProcess.Close()
-				args2 = "/X{825D568B-287E-4858-B463-74321B7A0EA8} /q REBOOT=ReallySuppress"
-				oProcess.StartInfo = new ProcessStartInfo("MsiExec.exe", args2)
+				msiArgs = "/X{825D568B-287E-4858-B463-74321B7A0EA8} /q REBOOT=ReallySuppress"
+				oProcess.StartInfo = New ProcessStartInfo("MsiExec.exe", msiArgs)
 				oProcess.Start()
 				oProcess.WaitForExit()
 				oProcess.Close()
@@ -308,8 +303,8 @@ Public Class Starter
 			
 			Try
 				oProcess = New Process()
-				args2 = "/i """ + unpackTo + "\Setup.msi"" /qb REBOOT=ReallySuppress TARGETDIR=""" + installPath + """"
-				oProcess.StartInfo = new ProcessStartInfo("MsiExec.exe", args2)
+				msiArgs = "/i """ + unpackTo + "\Setup.msi"" /qb REBOOT=ReallySuppress TARGETDIR=""" + installPath + """"
+				oProcess.StartInfo = New ProcessStartInfo("MsiExec.exe", msiArgs)
 				oProcess.Start()
 				oProcess.WaitForExit()
 				oProcess.Close()
