@@ -89,7 +89,7 @@ Imports Microsoft.Win32
     Private Sub SetRunAtStartup(ByVal app_name As String, _
             ByVal app_path As String, _
             Optional ByVal run_at_startup As Boolean = True)
-        On Error GoTo L0
+        On Error GoTo ErrorExit
         ' Open the Run registry key.
         Dim start_key As RegistryKey = Registry.CurrentUser.OpenSubKey( _
             "Software\Microsoft\Windows\CurrentVersion\Run", True)
@@ -108,7 +108,7 @@ Imports Microsoft.Win32
         start_key.Close()
 
         Exit Sub
-L0:
+ErrorExit:
     End Sub
 
 End Class
