@@ -170,7 +170,7 @@ Partial Public Class Form_Main
 #End Region
 
 #Region " Menu Help"
-    Private Sub MenuItem_MH_CheckForUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_MH_CheckForUpgrades.Click
+    Private Sub MenuItem_MH_CheckForUpgrades_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_MH_CheckForUpgrades.Click
         S_System_StartCheckForUpgrade(False)
     End Sub
     Private Sub MenuItem_MH_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_MH_About.Click
@@ -188,7 +188,7 @@ Partial Public Class Form_Main
         MenuItem_MF_AddFeed.PerformClick()
     End Sub
 
-    Private Sub MenuItem_G_GetGroupHeadlines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_G_GetNewGroupHeadlines.Click
+    Private Sub MenuItem_G_GetNewGroupHeadlines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_G_GetNewGroupHeadlines.Click
         ' The selected node's Tag is the key used to look up the feed or group.
         S_Headlines_BackgroundCheckForNewHeadlines(False, F_Feeds_GetFeed(CType(TreeView_Feeds.SelectedNode.Tag, String)))
     End Sub

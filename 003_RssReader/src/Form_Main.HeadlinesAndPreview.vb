@@ -583,7 +583,7 @@ Partial Public Class Form_Main
         End Try
     End Sub
 
-    Private Sub comboTypeFilter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_TypeFilter.SelectedIndexChanged
+    Private Sub ComboBox_TypeFilter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_TypeFilter.SelectedIndexChanged
         ' Ignored before startup and while boolTypeFilter is set.
         If boolStarted = True And boolTypeFilter = False Then
             ' Tells NavigateComplete2 to return focus to this combo box after the reload.

@@ -132,7 +132,7 @@ Partial Public Class Form_Main
 #End Region
 
 
-    Private Sub comboDateFilter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_DateFilter.SelectedIndexChanged
+    Private Sub ComboBox_DateFilter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_DateFilter.SelectedIndexChanged
         ' Does nothing before startup finishes or while boolDateFilter is set, so those changes
         ' neither reload the list nor overwrite the saved setting.
         If boolStarted And (Not boolDateFilter) Then
