@@ -557,7 +557,7 @@ Partial Public Class Form_Main
                 EachItem.Font = FontHeadlinesRead
                 ' SubItems(7) holds the key that C_GetFeedData uses to look up a headline. The
                 ' same column is used in every headline command.
-                Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(7).Text)
+                Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 ' Important headlines keep the important colour whether they are read or unread.
                 ' Only the font and icon change.
                 If headline.m_nImportance = 1 Then
@@ -567,7 +567,7 @@ Partial Public Class Form_Main
                 End If
                 EachItem.ImageIndex = IMAGE_READ
 
-                feed.S_SetHeadlineRead(EachItem.SubItems(7).Text, True)
+                feed.S_SetHeadlineRead(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text, True)
                 boolSaveFeedData = True
             Next
             ' The menu states are flipped on the basis that every selected headline is now read.
@@ -589,7 +589,7 @@ Partial Public Class Form_Main
         Else
             For Each EachItem As ListViewItem In ListView_Headlines.SelectedItems
                 EachItem.Font = FontHeadlinesUnread
-                Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(7).Text)
+                Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 If headline.m_nImportance = 1 Then
                     EachItem.ForeColor = Common.FontColorHeadlinesImportant
                 Else
@@ -597,7 +597,7 @@ Partial Public Class Form_Main
                 End If
                 EachItem.ImageIndex = 5
 
-                F_Feeds_GetSelectedFeed().S_SetHeadlineRead(EachItem.SubItems(7).Text, False)
+                F_Feeds_GetSelectedFeed().S_SetHeadlineRead(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text, False)
                 ' m_bForceUnread is raised together with the save flag, so later code can see that
                 ' headlines were explicitly made unread.
                 m_bForceUnread = True
@@ -635,7 +635,7 @@ Partial Public Class Form_Main
         If TypeOf (feed) Is C_GetFeedGroupData Then
         Else
             For Each EachItem As ListViewItem In ListView_Headlines.SelectedItems
-                headline = feed.F_GetHeadline(EachItem.SubItems(7).Text)
+                headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 ' Headlines that cannot be found under their key are skipped.
                 If headline IsNot Nothing Then
                     headline.m_nImportance = nValue
@@ -654,7 +654,7 @@ Partial Public Class Form_Main
         Else
             ' Every selected headline is opened in the browser, one call per headline.
             For Each EachItem As ListViewItem In ListView_Headlines.SelectedItems
-                headline = feed.F_GetHeadline(EachItem.SubItems(7).Text)
+                headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 If headline IsNot Nothing Then
                     S_System_OpenInBrowser(headline.m_strURL)
                 End If
@@ -669,7 +669,7 @@ Partial Public Class Form_Main
         If TypeOf (feed) Is C_GetFeedGroupData Or ListView_Headlines.SelectedItems.Count = 0 Then
         Else
             ' A mail with the first selected headline's title as subject and its link as body.
-            headline = feed.F_GetHeadline(ListView_Headlines.SelectedItems(0).SubItems(7).Text)
+            headline = feed.F_GetHeadline(ListView_Headlines.SelectedItems(0).SubItems(HEADLINE_MD5_SUBITEM).Text)
             If headline IsNot Nothing Then
                 S_System_OpenInBrowser("mailto:?subject=" & Uri.EscapeDataString(ListView_Headlines.SelectedItems(0).SubItems(2).Text) & "&body=" & Uri.EscapeDataString(headline.m_strURL))
             End If

@@ -583,7 +583,7 @@ Partial Public Class Form_Main
                     ' SubItems(7) holds the headline's MD5 key, the same value
                     ' S_Headlines_Select matches. The list items need at least eight subitems.
                     Dim curHeadline As C_Headline = _
-                        curFeed.F_GetHeadline(item.SubItems(7).Text)
+                        curFeed.F_GetHeadline(item.SubItems(HEADLINE_MD5_SUBITEM).Text)
 
                     If (Not curHeadline Is Nothing) Then
                         If (curHeadline.m_nImportance = 0) Then
@@ -754,7 +754,7 @@ Partial Public Class Form_Main
                     If (curItem.Index > ListView_Headlines.SelectedItems(0).Index) Then
                         If (curItem.Index < ListView_Headlines.Items.Count) Then
                             If (ListView_Headlines.Items(curItem.Index).ImageIndex() = 5) Then
-                                S_Headlines_Select(ListView_Headlines.Items(curItem.Index).SubItems(7).Text(), False)
+                                S_Headlines_Select(ListView_Headlines.Items(curItem.Index).SubItems(HEADLINE_MD5_SUBITEM).Text(), False)
                                 Exit For
                             End If
                         End If
@@ -973,7 +973,7 @@ Partial Public Class Form_Main
                     End If
                 End If
 
-                If (curItem.SubItems(7).Text.Equals(strMD5)) Then
+                If (curItem.SubItems(HEADLINE_MD5_SUBITEM).Text.Equals(strMD5)) Then
                     ListView_Headlines.Items(intCurItem).Focused = True
                     ListView_Headlines.Items(intCurItem).EnsureVisible()
                     ListView_Headlines.Items(intCurItem).Selected = True
@@ -1101,7 +1101,7 @@ Partial Public Class Form_Main
                 item.Font = Common.FontHeadlinesRead
 
                 Dim curHeadline As C_Headline = _
-                    curFeed.F_GetHeadline(item.SubItems(7).Text)
+                    curFeed.F_GetHeadline(item.SubItems(HEADLINE_MD5_SUBITEM).Text)
 
                 If (Not curHeadline Is Nothing) Then
                     ' Importance 1 keeps the important color even when read. A headline that is
@@ -1155,7 +1155,7 @@ Partial Public Class Form_Main
                 '' Set to unread
                 item.Font = Common.FontHeadlinesUnread
 
-                Dim curHeadline As C_Headline = curFeed.F_GetHeadline(item.SubItems(7).Text)
+                Dim curHeadline As C_Headline = curFeed.F_GetHeadline(item.SubItems(HEADLINE_MD5_SUBITEM).Text)
 
                 If (Not curHeadline Is Nothing) Then
                     If (curHeadline.m_nImportance = 1) Then
@@ -1189,7 +1189,7 @@ Partial Public Class Form_Main
                                             ByVal hd As C_Headline, _
                                             ByVal boolChangeColor As Boolean)
         ' SubItems(1) is the importance column, the one sorted as IMPORTANCE.
-        Dim icon As ListViewItem.ListViewSubItem = item.SubItems(1)
+        Dim icon As ListViewItem.ListViewSubItem = item.SubItems(IMPORTANCE_SUBITEM)
 
         ' Importance 1 means important. A read important headline gets the important font; an
         ' unread one keeps the unread font so it still stands out as unread.

@@ -123,7 +123,7 @@ Partial Public Class Form_Main
             For Each itemSel As ListViewItem In ListView_Headlines.SelectedItems
                 ' Sub-item 7 is the MD5 key added in S_Headlines_LoadHeadlinesList. Both places
                 ' must build it from the same fields in the same order.
-                Feed.F_DeleteHeadline(itemSel.SubItems(7).Text)
+                Feed.F_DeleteHeadline(itemSel.SubItems(HEADLINE_MD5_SUBITEM).Text)
             Next
 
             S_Headlines_LoadHeadlinesList(Feed, False)
