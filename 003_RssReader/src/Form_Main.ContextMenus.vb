@@ -595,7 +595,7 @@ Partial Public Class Form_Main
                 Else
                     EachItem.ForeColor = Common.FontColorHeadlinesUnread
                 End If
-                EachItem.ImageIndex = 5
+                EachItem.ImageIndex = IMAGE_UNREAD
 
                 F_Feeds_GetSelectedFeed().S_SetHeadlineRead(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text, False)
                 ' m_bForceUnread is raised together with the save flag, so later code can see that

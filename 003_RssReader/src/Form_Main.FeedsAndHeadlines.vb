@@ -249,8 +249,8 @@ Partial Public Class Form_Main
         TreeView_Feeds.Font = Common.FontGroupsAndFeeds
 
         If (TypeOf (Feed) Is C_GetFeedGroupData) Then
-            treeFeed.ImageIndex = 39
-            treeFeed.SelectedImageIndex = 40
+            treeFeed.ImageIndex = IMAGE_GROUP_CLOSE
+            treeFeed.SelectedImageIndex = IMAGE_GROUP_OPEN
         ElseIf (Not Feed Is Nothing) Then
             '' Use feed icon when downloaded
             If (File.Exists(Feed.F_GetIconfile())) Then
@@ -301,8 +301,8 @@ Partial Public Class Form_Main
         ' The root has no Tag, so S_Feeds_LoadFeeds loads the children of every group under it.
         Dim treeMyFeeds As New TreeNode("My feeds")
 
-        treeMyFeeds.ImageIndex = 41
-        treeMyFeeds.SelectedImageIndex = 41
+        treeMyFeeds.ImageIndex = IMAGE_ROOT
+        treeMyFeeds.SelectedImageIndex = IMAGE_ROOT
 
         ' Reset here; S_Feeds_LoadFeeds sets it True for each non-group feed it adds.
         boolFeedExist = False
@@ -753,7 +753,7 @@ Partial Public Class Form_Main
                     ' top; with no later unread headline, nothing changes.
                     If (curItem.Index > ListView_Headlines.SelectedItems(0).Index) Then
                         If (curItem.Index < ListView_Headlines.Items.Count) Then
-                            If (ListView_Headlines.Items(curItem.Index).ImageIndex() = 5) Then
+                            If (ListView_Headlines.Items(curItem.Index).ImageIndex() = IMAGE_UNREAD) Then
                                 S_Headlines_Select(ListView_Headlines.Items(curItem.Index).SubItems(HEADLINE_MD5_SUBITEM).Text(), False)
                                 Exit For
                             End If
@@ -1168,7 +1168,7 @@ Partial Public Class Form_Main
                 End If
 
                 ' Image 5 is the unread image that the Space key search looks for.
-                item.ImageIndex = 5
+                item.ImageIndex = IMAGE_UNREAD
             Next
 
             '' Mark the feed as unread and update the feed title.

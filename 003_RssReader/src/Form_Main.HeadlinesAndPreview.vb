@@ -247,7 +247,7 @@ Partial Public Class Form_Main
                                 Else
                                     valuesitem.Font = FontHeadlinesUnread
                                     valuesitem.ForeColor = FontColorHeadlinesUnread
-                                    valuesitem.ImageIndex = 5
+                                    valuesitem.ImageIndex = IMAGE_UNREAD
                                 End If
 
                                 If Headline.m_bNew Then
