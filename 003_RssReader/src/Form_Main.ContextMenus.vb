@@ -560,7 +560,7 @@ Partial Public Class Form_Main
                 Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 ' Important headlines keep the important colour whether they are read or unread.
                 ' Only the font and icon change.
-                If headline.m_nImportance = 1 Then
+                If headline.m_nImportance = ImportanceType.IMPORTANT Then
                     EachItem.ForeColor = Common.FontColorHeadlinesImportant
                 Else
                     EachItem.ForeColor = FontColorHeadlinesRead
@@ -590,7 +590,7 @@ Partial Public Class Form_Main
             For Each EachItem As ListViewItem In ListView_Headlines.SelectedItems
                 EachItem.Font = FontHeadlinesUnread
                 Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
-                If headline.m_nImportance = 1 Then
+                If headline.m_nImportance = ImportanceType.IMPORTANT Then
                     EachItem.ForeColor = Common.FontColorHeadlinesImportant
                 Else
                     EachItem.ForeColor = Common.FontColorHeadlinesUnread

@@ -622,7 +622,7 @@ Partial Public Class Form_Main
                                     curHeadline.m_bRead = True
                                     item.Font = Common.FontHeadlinesRead
 
-                                    If (curHeadline.m_nImportance = 1) Then
+                                    If (curHeadline.m_nImportance = ImportanceType.IMPORTANT) Then
                                         item.ForeColor = Common.FontColorHeadlinesImportant
                                     Else
                                         item.ForeColor = Common.FontColorHeadlinesRead
@@ -670,13 +670,13 @@ Partial Public Class Form_Main
 
                             '' Show Headline in preview
                             '' What preview window must be used
-                            If (intMode = 0) Then
+                            If (intMode = MODE_DESCRIPTION) Then
                                 S_Preview_LoadHTMLFile(C_Headline.F_HeadlineGetHTMLfile())
 
-                            ElseIf (intMode = 1) Then
+                            ElseIf (intMode = MODE_PREVIEW) Then
                                 S_Preview_LoadHTMLFile(curHeadline.m_strURL)
 
-                            ElseIf (intMode = 2) Then
+                            ElseIf (intMode = MODE_BROWSER) Then
                                 S_System_OpenInBrowser(curHeadline.m_strURL)
                             End If
                         End If
@@ -1106,7 +1106,7 @@ Partial Public Class Form_Main
                 If (Not curHeadline Is Nothing) Then
                     ' Importance 1 keeps the important color even when read. A headline that is
                     ' not found takes the read color.
-                    If (curHeadline.m_nImportance = 1) Then
+                    If (curHeadline.m_nImportance = ImportanceType.IMPORTANT) Then
                         item.ForeColor = Common.FontColorHeadlinesImportant
                     Else
                         item.ForeColor = Common.FontColorHeadlinesRead
@@ -1158,7 +1158,7 @@ Partial Public Class Form_Main
                 Dim curHeadline As C_Headline = curFeed.F_GetHeadline(item.SubItems(HEADLINE_MD5_SUBITEM).Text)
 
                 If (Not curHeadline Is Nothing) Then
-                    If (curHeadline.m_nImportance = 1) Then
+                    If (curHeadline.m_nImportance = ImportanceType.IMPORTANT) Then
                         item.ForeColor = Common.FontColorHeadlinesImportant
                     Else
                         item.ForeColor = Common.FontColorHeadlinesUnread
@@ -1193,7 +1193,7 @@ Partial Public Class Form_Main
 
         ' Importance 1 means important. A read important headline gets the important font; an
         ' unread one keeps the unread font so it still stands out as unread.
-        If (hd.m_nImportance = 1) Then
+        If (hd.m_nImportance = ImportanceType.IMPORTANT) Then
             If (hd.m_bRead = True) Then
                 item.Font = Common.FontHeadlinesImportant
             Else
