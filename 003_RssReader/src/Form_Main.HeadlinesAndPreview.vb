@@ -439,8 +439,8 @@ Partial Public Class Form_Main
                 Process.Start("IExplore.exe", strAddress)
             End If
         Catch ex As Exception
-            ' IMAGE_READ is 16, which as a message box style is the Critical icon.
-            MsgBox("Can't open browser with URL " & strAddress & vbNewLine & ex.Message, IMAGE_READ)
+            ' MsgBoxStyle.Critical is 16, which as a message box style is the Critical icon.
+            MsgBox("Can't open browser with URL " & strAddress & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -517,7 +517,7 @@ Partial Public Class Form_Main
             End If
             writer.Close()
         Catch ex As Exception
-            MsgBox("Error: " & nPos & " Can't write style sheet" & vbNewLine & ex.Message, IMAGE_READ)
+            MsgBox("Error: " & nPos & " Can't write style sheet" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
