@@ -161,7 +161,7 @@ Partial Public Class Form_Main
         ' Set for as long as the list is rebuilt. It is reset after the Try, so it also drops when
         ' loading fails.
         boolLoadHeadlines = True
-        Dim nCounter As Integer
+        Dim nListViewItems As Integer
         Dim i As Integer
         Dim boolFilter As Boolean
         Dim Headline As C_Headline
@@ -279,7 +279,7 @@ Partial Public Class Form_Main
                                 S_Headlines_MarkAsImportant(valuesitem, Headline, False)
                                 ListView_Headlines.Items.Add(valuesitem)
 
-                                nCounter = nCounter + 1
+                                nListViewItems = nListViewItems + 1
                             End If
                         Next
 
@@ -289,7 +289,7 @@ Partial Public Class Form_Main
 
             ' When nothing passed the filters, the context menu is disabled and one placeholder
             ' row without a Tag is shown.
-            If nCounter = 0 Then
+            If nListViewItems = 0 Then
                 'no headlines in this feed
                 For Each item As Object In ContextMenu_Headlines.MenuItems
                     item.Enabled = False
