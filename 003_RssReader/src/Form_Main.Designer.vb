@@ -715,7 +715,7 @@ Partial Public Class Form_Main
         'ImageList1
         '
         Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
-        Me.ImageList1.ImageSize = New System.Drawing.Size(IMAGE_READ, IMAGE_READ)
+        Me.ImageList1.ImageSize = New System.Drawing.Size(16, 16)
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         '
@@ -822,7 +822,7 @@ Partial Public Class Form_Main
         Me.Label_Address.ForeColor = System.Drawing.Color.Black
         Me.Label_Address.Location = New System.Drawing.Point(713, 200)
         Me.Label_Address.Name = "Label_Address"
-        Me.Label_Address.Size = New System.Drawing.Size(51, IMAGE_READ)
+        Me.Label_Address.Size = New System.Drawing.Size(51, 16)
         Me.Label_Address.TabIndex = 99
         Me.Label_Address.Text = "Address:"
         '
@@ -834,7 +834,7 @@ Partial Public Class Form_Main
         Me.Label_AddressImage.ForeColor = System.Drawing.Color.Black
         Me.Label_AddressImage.Location = New System.Drawing.Point(696, 200)
         Me.Label_AddressImage.Name = "Label_AddressImage"
-        Me.Label_AddressImage.Size = New System.Drawing.Size(IMAGE_READ, IMAGE_READ)
+        Me.Label_AddressImage.Size = New System.Drawing.Size(16, 16)
         Me.Label_AddressImage.TabIndex = 6
         '
         'AxWebBrowser_Preview
@@ -1089,7 +1089,7 @@ Partial Public Class Form_Main
         '
         Me.Label_DateFilter.Location = New System.Drawing.Point(408, 14)
         Me.Label_DateFilter.Name = "Label_DateFilter"
-        Me.Label_DateFilter.Size = New System.Drawing.Size(58, IMAGE_READ)
+        Me.Label_DateFilter.Size = New System.Drawing.Size(58, 16)
         Me.Label_DateFilter.TabIndex = 97
         Me.Label_DateFilter.Text = "Date filter:"
         Me.Label_DateFilter.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1107,7 +1107,7 @@ Partial Public Class Form_Main
         '
         Me.Label_Keyword.Location = New System.Drawing.Point(596, 14)
         Me.Label_Keyword.Name = "Label_Keyword"
-        Me.Label_Keyword.Size = New System.Drawing.Size(52, IMAGE_READ)
+        Me.Label_Keyword.Size = New System.Drawing.Size(52, 16)
         Me.Label_Keyword.TabIndex = 96
         Me.Label_Keyword.Text = "Keyword:"
         Me.Label_Keyword.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1128,7 +1128,7 @@ Partial Public Class Form_Main
         '
         'ImageList_Address
         '
-        Me.ImageList_Address.ImageSize = New System.Drawing.Size(IMAGE_READ, IMAGE_READ)
+        Me.ImageList_Address.ImageSize = New System.Drawing.Size(16, 16)
         Me.ImageList_Address.ImageStream = CType(resources.GetObject("ImageList_Address.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList_Address.TransparentColor = System.Drawing.Color.Transparent
         '
@@ -1309,7 +1309,7 @@ Partial Public Class Form_Main
         '
         Me.Label_TypeFilter.Location = New System.Drawing.Point(260, 14)
         Me.Label_TypeFilter.Name = "Label_TypeFilter"
-        Me.Label_TypeFilter.Size = New System.Drawing.Size(32, IMAGE_READ)
+        Me.Label_TypeFilter.Size = New System.Drawing.Size(32, 16)
         Me.Label_TypeFilter.TabIndex = 98
         Me.Label_TypeFilter.Text = "Type:"
         Me.Label_TypeFilter.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -439,7 +439,6 @@ Partial Public Class Form_Main
                 Process.Start("IExplore.exe", strAddress)
             End If
         Catch ex As Exception
-            ' MsgBoxStyle.Critical is 16, which as a message box style is the Critical icon.
             MsgBox("Can't open browser with URL " & strAddress & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
