@@ -577,10 +577,10 @@ Partial Public Class Form_Main
 	'Function thet gets new feed headlines of one.
 	Public Shared Sub S_GetNewFeedHeadlines(ByVal form As Form_Main)
 		Dim FeedData As C_GetFeedData = form.F_Feeds_GetSelectedFeed()
-		Dim MyI As Integer
-		Dim MyI2 As Integer
-		' MyI3 sums the new headlines of every feed checked, so that a group reports them all.
-		Dim MyI3 As Integer
+		Dim intNewHeadlines As Integer
+		Dim intMarkedOld As Integer
+		' intSumNewHeadlines sums the new headlines of every feed checked, so that a group reports them all.
+		Dim intSumNewHeadlines As Integer
 		If Not FeedData Is Nothing Then
 			Dim HashTableFeeds As Hashtable
 			If TypeOf FeedData Is C_GetFeedGroupData Then
@@ -589,19 +589,17 @@ Partial Public Class Form_Main
 				HashTableFeeds = New Hashtable()
 				HashTableFeeds.Add(FeedData.F_GetFeedURL(), FeedData)
 			End If
-			Dim d As IDictionaryEnumerator
-			d = HashTableFeeds.GetEnumerator()
-			Do While d.MoveNext()
-				FeedData = CType(d.Value, C_GetFeedData)
-				Dim strLastLink As String
-				strLastLink = FeedData.F_GetFeedURL()
+			Dim enumFeeds As IDictionaryEnumerator
+			enumFeeds = HashTableFeeds.GetEnumerator()
+			Do While enumFeeds.MoveNext()
+				FeedData = CType(enumFeeds.Value, C_GetFeedData)
 				If FeedData.m_bActive Then
 					form.StatusText.Text = "Checking feed """ & FeedData.m_strTitle & """ for new headlines"
 
-					MyI2 = MyI2 + FeedData.F_MarkAllOld(True)
-					MyI = FeedData.F_Parse(strLastLink)
-					If MyI > 0 Then
-						MyI3 = MyI3 + MyI
+					intMarkedOld = intMarkedOld + FeedData.F_MarkAllOld(True)
+					intNewHeadlines = FeedData.F_Parse(FeedData.F_GetFeedURL())
+					If intNewHeadlines > 0 Then
+						intSumNewHeadlines = intSumNewHeadlines + intNewHeadlines
 						FeedData.F_FeedUpdateHTMLfile()
 						Dim intMode As Integer
 						intMode = FeedData.m_nPopup
@@ -615,14 +613,14 @@ Partial Public Class Form_Main
 					End If
 
 					Dim Node As TreeNode = form.TreeView_Feeds.SelectedNode
-					If (MyI = -1) Then
+					If (intNewHeadlines = -1) Then
 						Node.ForeColor = FontColorFeedsFailed
 					Else
 						Node.ForeColor = FontColorFeedsUnread
 					End If
 				End If
 			Loop
-			If MyI3 > 0 Then MyI = MyI3
+			If intSumNewHeadlines > 0 Then intNewHeadlines = intSumNewHeadlines
 		End If
 
 		FeedData = form.F_Feeds_GetSelectedFeed()
@@ -643,15 +641,15 @@ Partial Public Class Form_Main
 				End If
 			Next
 		Else
-			If MyI > 0 Then
+			If intNewHeadlines > 0 Then
 				FeedData.S_SortHeadlines()
 				form.S_Preview_CreateHTMLFile(FeedData)
 			End If
 
-			If MyI <> -1 Then form.S_Feeds_UpdateNumberUnreadHeadlines(FeedData)
+			If intNewHeadlines <> -1 Then form.S_Feeds_UpdateNumberUnreadHeadlines(FeedData)
 		End If
 
-		If (MyI > 0 Or MyI2 > 0) Then
+		If (intNewHeadlines > 0 Or intMarkedOld > 0) Then
 			form.boolSaveFeedData = False
 			C_FeedEdit1.F_SaveFeedData(F_System_GetStoragePath())
 
@@ -659,7 +657,7 @@ Partial Public Class Form_Main
 
 		End If
 
-		If MyI > 0 Then
+		If intNewHeadlines > 0 Then
 			If intSound = 0 Then
 				C_PlayWAV1.PlayWAV(Application.StartupPath & "\mail.wav", False)
 			ElseIf intSound = 1 Then
@@ -669,10 +667,10 @@ Partial Public Class Form_Main
 			S_System_PopupNewHeadlinesPopup(form)
 		End If
 
-		If MyI = -1 Then
+		If intNewHeadlines = -1 Then
 			form.arraylistHistory.Add(CStr(Now()) & " - failure while geting new headlines")
 		Else
-			form.arraylistHistory.Add(CStr(Now()) & " - " & CStr(MyI) & " new headlines found")
+			form.arraylistHistory.Add(CStr(Now()) & " - " & CStr(intNewHeadlines) & " new headlines found")
 		End If
 
 		form.NotifyIcon_SystemTray.Text = "RssReader" & vbCrLf & "Last update: " & CStr(Now())
@@ -680,10 +678,10 @@ Partial Public Class Form_Main
 		form.MenuItem_F_GetNewFeedHeadlines.Enabled = True
 		form.MenuItem_S_GetAllNewHeadlines.Enabled = True
 
-		If MyI = -1 Then
+		If intNewHeadlines = -1 Then
 			form.StatusText.Text = "Finished failure while geting new headlines"
 		Else
-			form.StatusText.Text = "Finished " & CStr(MyI) & " new headlines found"
+			form.StatusText.Text = "Finished " & CStr(intNewHeadlines) & " new headlines found"
 		End If
 
 		If Not FeedData Is Nothing Then form.arraylistHistory.Add(CStr(Now()) & " - Finished manual feed (" & FeedData.m_strTitle & ") new headlines check")
