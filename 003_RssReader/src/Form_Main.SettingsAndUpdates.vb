@@ -107,14 +107,14 @@ Partial Public Class Form_Main
 				Dim intVersion As Integer
 				Dim intError As Integer = 0
 				Try
-					intVersion = CInt(C_RegistryEdit1.getIntOption("Version", 0))
+					intVersion = C_RegistryEdit1.getIntOption("Version", 0)
 					intError = 1
 					If intVersion < 1008729 Then
 						If C_RegistryEdit1.getStringOption("ProxyPassword", "").Length > 0 Then
 							intError = 2
-							If InStr(CStr(C_RegistryEdit1.getStringOption("ProxyPassword", "")), "%", CompareMethod.Binary) = 0 Then
+							If InStr(C_RegistryEdit1.getStringOption("ProxyPassword", ""), "%", CompareMethod.Binary) = 0 Then
 								intError = 3
-								C_RegistryEdit1.S_AddKeyValue("ProxyPassword", C_Crypto1.F_Encrypt(CStr(C_RegistryEdit1.getStringOption("ProxyPassword", ""))))
+								C_RegistryEdit1.S_AddKeyValue("ProxyPassword", C_Crypto1.F_Encrypt(C_RegistryEdit1.getStringOption("ProxyPassword", "")))
 								C_RegistryEdit1.S_SaveKeys()
 							End If
 						End If
@@ -321,7 +321,7 @@ Partial Public Class Form_Main
 			WebRequestPage.UserAgent = "RssReader/" & Application.ProductVersion & " (http://www.feedreader.example) " & Environment.OSVersion.ToString()
 
 			Dim myProxy As WebProxy
-			myProxy = F_System_GetProxy(CStr(strLink))
+			myProxy = F_System_GetProxy(strLink)
 			If Not (myProxy Is Nothing) Then
 				WebRequestPage.Proxy = CType(myProxy, IWebProxy)
 				WebRequestPage.Headers.Add("Cache-Control", "no-cache")
@@ -386,8 +386,7 @@ Partial Public Class Form_Main
 				Dim FormUpdate As New Form_CheckForUpdates()
 				FormUpdate.lblCurRelease.Text = Application.ProductVersion
 				FormUpdate.lblNextRelease.Text = VersionRelease
-				Dim ret As System.Windows.Forms.DialogResult = FormUpdate.ShowDialog()
-				If ret = (System.Windows.Forms.DialogResult.Yes) Then
+				If FormUpdate.ShowDialog() = (System.Windows.Forms.DialogResult.Yes) Then
 					S_System_StartUpgrade(form, VersionReleaseReal)
 				End If
 			Else
