@@ -54,7 +54,7 @@ Partial Public Class Form_Main
 
 			'Load registry keys.
 			C_RegistryEdit1.F_LoadKeys()
-			intStep = ERR_VERSION
+			intStep = 1
 			'Window stuff.
 			Dim boolWriteKeys As Boolean
 			boolWriteKeys = False
@@ -70,7 +70,7 @@ Partial Public Class Form_Main
 				C_RegistryEdit1.S_AddKeyValue("MeLeft", intLeft)
 				boolWriteKeys = True
 			End If
-			intStep = ERR_PASSWORD
+			intStep = 2
 			If C_RegistryEdit1.getIntOption("MeTop", 0) = 0 Then
 				intTop = CInt(Screen.PrimaryScreen.WorkingArea.Height / 2)
 				If intTop > Int(573 / 2) Then
@@ -81,70 +81,70 @@ Partial Public Class Form_Main
 				C_RegistryEdit1.S_AddKeyValue("MeTop", intTop)
 				boolWriteKeys = True
 			End If
-			intStep = ERR_PASSWORD_CRYPT
+			intStep = 3
 			If C_RegistryEdit1.getIntOption("MeWidth", 0) = 0 Then
 				C_RegistryEdit1.S_AddKeyValue("MeWidth", 794)
 				boolWriteKeys = True
 			End If
-			intStep = ERR_DATEFILTER_OLD_VALUES
+			intStep = 4
 			If C_RegistryEdit1.getIntOption("MeHeight", 0) = 0 Then
 				C_RegistryEdit1.S_AddKeyValue("MeHeight", 573)
 				boolWriteKeys = True
 			End If
-			intStep = ERR_DATEFILTER_FIX_FIRST_VALUE
+			intStep = 5
 			If boolWriteKeys Then
 				C_RegistryEdit1.S_SaveKeys()
 			End If
-			intStep = ERR_DATEFILTER_FIX_OTHER_VALUES
+			intStep = 6
 			Me.Left = C_RegistryEdit1.getIntOption("MeLeft", 0)
 			Me.Top = C_RegistryEdit1.getIntOption("MeTop", 0)
 			Me.Width = C_RegistryEdit1.getIntOption("MeWidth", 0)
 			Me.Height = C_RegistryEdit1.getIntOption("MeHeight", 0)
-			intStep = ERR_FONT_SETTINGS
+			intStep = 7
 			FormOptions = New Form_Options()
 			'Version related stuff.
 			If C_RegistryEdit1.getBooleanOption("First", True) Then
 				Dim intVersion As Integer
-				Dim intError As Integer = 0
+				Dim intError As Integer = ERR_INIT
 				Try
 					intVersion = C_RegistryEdit1.getIntOption("Version", 0)
-					intError = 1
+					intError = ERR_VERSION
 					If intVersion < 1008729 Then
 						If C_RegistryEdit1.getStringOption("ProxyPassword", "").Length > 0 Then
-							intError = 2
+							intError = ERR_PASSWORD
 							If InStr(C_RegistryEdit1.getStringOption("ProxyPassword", ""), "%", CompareMethod.Binary) = 0 Then
-								intError = 3
+								intError = ERR_PASSWORD_CRYPT
 								C_RegistryEdit1.S_AddKeyValue("ProxyPassword", C_Crypto1.F_Encrypt(C_RegistryEdit1.getStringOption("ProxyPassword", "")))
 								C_RegistryEdit1.S_SaveKeys()
 							End If
 						End If
 					End If
-					intError = 4
+					intError = ERR_DATEFILTER_OLD_VALUES
 					If intVersion < 1008739 Then
 						If C_RegistryEdit1.getIntOption("DateFilter", 0) = -1 Then
-							intError = 5
+							intError = ERR_DATEFILTER_FIX_FIRST_VALUE
 							C_RegistryEdit1.S_AddKeyValue("DateFilter", 0)
 							C_RegistryEdit1.S_SaveKeys()
 						ElseIf C_RegistryEdit1.getIntOption("DateFilter", 0) = 0 Then
-							intError = 6
+							intError = ERR_DATEFILTER_FIX_OTHER_VALUES
 							C_RegistryEdit1.S_AddKeyValue("DateFilter", 1)
 							C_RegistryEdit1.S_SaveKeys()
 						End If
 					End If
-					intError = 7
+					intError = ERR_FONT_SETTINGS
 					If intVersion < 1008801 Then
 						If C_RegistryEdit1.getStringOption("FontGroupsAndFeeds", "").Length > 0 Then
-							intError = 8
+							intError = ERR_VERSION_STEP1
 							FormOptions.S_ResetFonts()
 						End If
 					End If
-					intError = 9
+					intError = ERR_VERSION_STEP2
 					'Make 1.0.88.1 -> 01008801
 					Dim arVerNumber() As String = Split(Application.ProductVersion, ".")
 					Dim strVerNumber As String
 					Dim intCount As Integer
 					Dim strAdd As String
-					intError = 10
+					intError = ERR_VERSION_STEP3
 					For intCount = 0 To UBound(arVerNumber)
 						If CDbl(arVerNumber(intCount)) < 10 Then
 							strAdd = "0"
@@ -154,7 +154,7 @@ Partial Public Class Form_Main
 						strVerNumber = strVerNumber & strAdd & arVerNumber(intCount)
 					Next
 
-					intError = 11
+					intError = ERR_VERSION_STEP4
 					If intVersion < CInt(strVerNumber) Then
 						C_RegistryEdit1.S_AddKeyValue("Version", CInt(strVerNumber))
 						C_RegistryEdit1.S_SaveKeys()
@@ -163,11 +163,11 @@ Partial Public Class Form_Main
 					MsgBox("Error " & CStr(intError) & " upgrading registry settings" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
 				End Try
 			End If
-			intStep = ERR_VERSION_STEP1
+			intStep = 8
 			'Other stuff.
 			FormOptions.S_LoadRegistry()
 
-			intStep = ERR_VERSION_STEP2
+			intStep = 9
 			'20041228 - cu FileUpgrade, mai trebuie sa setam casuta "Show popup" daca si numai daca nu avem nimic selectat in registry - caz in care folosim valoarea implicita - Checked = TRUE.
 			If C_RegistryEdit1.getBooleanOption("ShowPopupG", False) Then
 				MenuItem_S_ShowPopup.Checked = False
@@ -176,13 +176,13 @@ Partial Public Class Form_Main
 			End If
 			MenuItem_S_SoundOn.Checked = (intSound <> 2)
 
-			intStep = ERR_VERSION_STEP3
+			intStep = 10
 			'Write the stylsheet if is the first time the program is runned.
 			If C_RegistryEdit1.getBooleanOption("First", True) = True Then
 				S_System_WriteStyleSheet()
 			End If
 
-			intStep = ERR_VERSION_STEP4
+			intStep = 11
 			TreeView_Feeds.BackColor = FontBgColorGroupsAndFeeds
 			intStep = 12
 			ListView_Headlines.BackColor = FontBgColorHeadlines
