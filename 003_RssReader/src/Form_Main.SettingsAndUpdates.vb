@@ -227,17 +227,17 @@ Partial Public Class Form_Main
 			ToolBar1.Buttons.Item(11).Pushed = False
 			ToolBar1.Buttons.Item(10).Pushed = False
 			ToolBar1.Buttons.Item(9).Pushed = False
-			If 0 = intHeadlineMode Then
+			If MODE_DESCRIPTION = intHeadlineMode Then
 				'Mode HW.
 				ToolBar1.Buttons.Item(11).Pushed = True
 				intLastButton = 11
 				intButton = 11
-			ElseIf 2 = intHeadlineMode Then
+			ElseIf MODE_BROWSER = intHeadlineMode Then
 				'Mode H.
 				ToolBar1.Buttons.Item(10).Pushed = True
 				intLastButton = 10
 				intButton = 10
-			ElseIf 1 = intHeadlineMode Then
+			ElseIf MODE_PREVIEW = intHeadlineMode Then
 				'Mode W.
 				ToolBar1.Buttons.Item(9).Pushed = True
 				intLastButton = 9

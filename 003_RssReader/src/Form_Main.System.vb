@@ -497,7 +497,7 @@ Partial Public Class Form_Main
                 intLastButton = intButton
                 intButton = 9
 
-                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", 1)
+                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", MODE_PREVIEW)
 
             Case 10
                 ToolBar1.Buttons.Item(9).Pushed = False
@@ -506,7 +506,7 @@ Partial Public Class Form_Main
                 intLastButton = intButton
                 intButton = CONTROLS_SPACE
 
-                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", 2)
+                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", MODE_BROWSER)
 
             Case 11
                 ToolBar1.Buttons.Item(9).Pushed = False
@@ -515,7 +515,7 @@ Partial Public Class Form_Main
                 intLastButton = intButton
                 intButton = 11
 
-                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", 0)
+                Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", MODE_DESCRIPTION)
 
         End Select
 
