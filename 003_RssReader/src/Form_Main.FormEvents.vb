@@ -225,14 +225,14 @@ Partial Public Class Form_Main
                     intHeadlineToView = 9
                 End If
             ElseIf e.Button.Tag Is "Browser2" Then
-                ' CONTROLS_SPACE is 10 here, the button number that Case 10 below opens in the
+                ' 10 here is the button number that Case 10 below opens in the
                 ' external browser.
-                If intButton = CONTROLS_SPACE Then
+                If intButton = 10 Then
                     intHeadlineToView = intLastButton
                     S_System_SwitchToolbarButtons(intLastButton)
                 Else
-                    S_System_SwitchToolbarButtons(CONTROLS_SPACE)
-                    intHeadlineToView = CONTROLS_SPACE
+                    S_System_SwitchToolbarButtons(10)
+                    intHeadlineToView = 10
                 End If
             ElseIf e.Button.Tag Is "Description" Then
                 If intButton = 11 Then

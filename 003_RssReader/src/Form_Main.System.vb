@@ -492,7 +492,7 @@ Partial Public Class Form_Main
         Select Case intButtonIndex
             Case 9
                 ToolBar1.Buttons.Item(9).Pushed = True
-                ToolBar1.Buttons.Item(CONTROLS_SPACE).Pushed = False
+                ToolBar1.Buttons.Item(10).Pushed = False
                 ToolBar1.Buttons.Item(11).Pushed = False
                 intLastButton = intButton
                 intButton = 9
@@ -501,16 +501,16 @@ Partial Public Class Form_Main
 
             Case 10
                 ToolBar1.Buttons.Item(9).Pushed = False
-                ToolBar1.Buttons.Item(CONTROLS_SPACE).Pushed = True
+                ToolBar1.Buttons.Item(10).Pushed = True
                 ToolBar1.Buttons.Item(11).Pushed = False
                 intLastButton = intButton
-                intButton = CONTROLS_SPACE
+                intButton = 10
 
                 Common.C_RegistryEdit1.S_AddKeyValue("HeadlineMode", MODE_BROWSER)
 
             Case 11
                 ToolBar1.Buttons.Item(9).Pushed = False
-                ToolBar1.Buttons.Item(CONTROLS_SPACE).Pushed = False
+                ToolBar1.Buttons.Item(10).Pushed = False
                 ToolBar1.Buttons.Item(11).Pushed = True
                 intLastButton = intButton
                 intButton = 11
