@@ -274,7 +274,7 @@ Partial Public Class Form_Main
                     If ListView_Headlines.SelectedItems.Count > 0 Then
                         ' Column 7 holds the headline link, used as the key to find the headline
                         ' in the selected feed.
-                        strLink = ListView_Headlines.SelectedItems(0).SubItems(7).Text
+                        strLink = ListView_Headlines.SelectedItems(0).SubItems(HEADLINE_MD5_SUBITEM).Text
                     End If
                 End If
                 Dim selectedFeed As C_GetFeedData = F_Feeds_GetSelectedFeed()
@@ -305,7 +305,7 @@ Partial Public Class Form_Main
 
             ' Style 16 shows the critical icon; the message includes the view number reached when
             ' the error occurred.
-            MsgBox("Error: " & intHeadlineToView & " when pressing toolbar button " & e.Button.Tag & vbCrLf & ex.Message, 16)
+            MsgBox("Error: " & intHeadlineToView & " when pressing toolbar button " & e.Button.Tag & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -456,7 +456,7 @@ Partial Public Class Form_Main
         Catch ex As Exception
             ' Style 16 shows the critical icon; any registry failure stops the remaining defaults
             ' from being written.
-            MsgBox("Error init registry " & vbCrLf & ex.Message, 16)
+            MsgBox("Error init registry " & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -482,7 +482,7 @@ Partial Public Class Form_Main
         End Try
         ' Style 4 shows Yes/No buttons. Answering No still falls through to delete the old file
         ' below, so the question is asked only once.
-        If MsgBox("Database Format changed. Do you want to import old feeds?", 4, "RssReader - import") = MsgBoxResult.Yes Then
+        If MsgBox("Database Format changed. Do you want to import old feeds?", MsgBoxStyle.YesNo, "RssReader - import") = MsgBoxResult.Yes Then
             Dim colFeeds As Xml.XmlNodeList = doc.SelectNodes("//feeds")
             For intFeed As Integer = 0 To CInt(colFeeds.Count) - 1
                 Dim element As Xml.XmlNode = CType(colFeeds(intFeed), Xml.XmlNode)
@@ -510,7 +510,7 @@ Partial Public Class Form_Main
                 IO.File.Delete(strFeedsFile)
             End If
         Catch ex As Exception
-            MsgBox("Can't delete old database" & vbCrLf & ex.Message, 16)
+            MsgBox("Can't delete old database" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -178,7 +178,7 @@ Partial Public Class Form_Main
                         ' Column 7 holds the headline link. It is read before the reload so the
                         ' same headline can be selected again afterwards.
                         If form.ListView_Headlines.SelectedItems.Count <> 0 Then
-                            strLink = form.ListView_Headlines.SelectedItems(0).SubItems(7).Text
+                            strLink = form.ListView_Headlines.SelectedItems(0).SubItems(HEADLINE_MD5_SUBITEM).Text
                         End If
                         form.S_Headlines_LoadHeadlinesList(Feed, False)
                         If strLink.Length > 0 Then
