@@ -484,8 +484,8 @@ Partial Public Class Form_Main
         ' below, so the question is asked only once.
         If MsgBox("Database Format changed. Do you want to import old feeds?", MsgBoxStyle.YesNo, "RssReader - import") = MsgBoxResult.Yes Then
             Dim colFeeds As Xml.XmlNodeList = doc.SelectNodes("//feeds")
-            For intFeed As Integer = 0 To CInt(colFeeds.Count) - 1
-                Dim element As Xml.XmlNode = CType(colFeeds(intFeed), Xml.XmlNode)
+            For intFeed As Integer = 0 To colFeeds.Count - 1
+                Dim element As Xml.XmlNode = colFeeds(intFeed)
                 'Add the feed
                 Dim MyFeedData As C_GetFeedData = New C_GetFeedData()
                 MyFeedData.m_strTitle = Common.F_GetSubNodeText(element, "feedtitle", Nothing)

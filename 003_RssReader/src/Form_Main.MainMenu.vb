@@ -190,7 +190,7 @@ Partial Public Class Form_Main
                 F_Headlines_CheckForNewFeedHeadlines1 = 1
             End If
         Catch e As Exception
-            form.arraylistHistory.Add(CType(CDate(Now), String) & " - Error 3 can't check feed, " & e.Message)
+            form.arraylistHistory.Add(CType(Now, String) & " - Error 3 can't check feed, " & e.Message)
         End Try
     End Function
 
@@ -231,7 +231,7 @@ Partial Public Class Form_Main
                         ' then cleared, and boolHistoryFinish marks that a run took place.
                         If form.boolHistory = True Then
                             If bCheckTimer = True Then
-                                form.arraylistHistory.Add(CType(CDate(Now), String) & " - Start auto all new headlines check")
+                                form.arraylistHistory.Add(CType(Now, String) & " - Start auto all new headlines check")
                             End If
                             form.boolHistory = False
                             form.boolHistoryFinish = True
@@ -281,13 +281,13 @@ Partial Public Class Form_Main
 
                         ' The last-update time is stamped even after a failed parse. A failing
                         ' feed is therefore not retried until its interval passes again.
-                        Feed.m_strLastUpdate = CType(CDate(Now), String)
+                        Feed.m_strLastUpdate = CType(Now, String)
                     End If
                 End If
             Else
             End If
         Catch e As Exception
-            form.arraylistHistory.Add(CType(CDate(Now), String) & " - Error 4 can't check feed, " & e.Message)
+            form.arraylistHistory.Add(CType(Now, String) & " - Error 4 can't check feed, " & e.Message)
         End Try
     End Function
 
@@ -297,8 +297,7 @@ Partial Public Class Form_Main
     ''' </summary>
     Public Function F_RemoveSpecialLineCHRs(ByVal txt As String) As String
         Dim strText As New System.Text.StringBuilder(Len(txt))
-        Dim V As Char() = txt.ToCharArray
-        For Each A As Char In V
+        For Each A As Char In txt.ToCharArray
             Select Case A
                 Case Chr(&H0)
                 Case Chr(&H8)
