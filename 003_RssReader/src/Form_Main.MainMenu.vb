@@ -35,7 +35,7 @@ Partial Public Class Form_Main
     ''' False skips the "CheckVersion" option.
     ''' </summary>
     Private Shared Function F_System_CheckForUpgrade(ByRef strLink As String, Optional ByVal bCheckRegistry As Boolean = True) As String
-        Dim bChceckVer As Boolean, x As Boolean
+        Dim bChceckVer As Boolean, bConnected As Boolean
         F_System_CheckForUpgrade = "" : strLink = ""
 
         Try
@@ -47,9 +47,9 @@ Partial Public Class Form_Main
 
             If bChceckVer = True Then
                 Dim xmldoc As Xml.XmlDocument
-                Dim hd As String = "", rf As String = "", cm As String = ""
+                Dim strUser As String = "", strError As String = "", strPassword As String = ""
 
-                xmldoc = Common.F_ReceivePage("http://updates.example/versions.xml", rf, x, hd, cm)
+                xmldoc = Common.F_ReceivePage("http://updates.example/versions.xml", strError, bConnected, strUser, strPassword)
 
                 If Not xmldoc Is Nothing Then
                     Dim Xnode As Xml.XmlNode
@@ -74,18 +74,18 @@ Partial Public Class Form_Main
     ''' Stops at the first match and returns Nothing if the URL is not found.
     ''' </summary>
     Public Shared Function F_Feeds_GetFeed(ByVal strURL As String) As C_GetFeedData
-        Dim g As C_GetFeedData
-        g = Common.C_FeedEdit1.F_GetFeedWithURL(strURL)
-        Dim E As IEnumerator
-        E = Common.C_FeedEdit1.GetEnumerator
-        ' g is tested on every pass, so the loop ends right after a group yields the feed.
-        While E.MoveNext And g Is Nothing
-            Dim F As C_GetFeedData = CType(E.Current, DictionaryEntry).Value
-            If TypeOf (F) Is C_GetFeedGroupData Then
-                g = CType(F, C_GetFeedGroupData).F_GetFeedDataWithURL(strURL)
+        Dim foundFeed As C_GetFeedData
+        foundFeed = Common.C_FeedEdit1.F_GetFeedWithURL(strURL)
+        Dim enumFeeds As IEnumerator
+        enumFeeds = Common.C_FeedEdit1.GetEnumerator
+        ' foundFeed is tested on every pass, so the loop ends right after a group yields the feed.
+        While enumFeeds.MoveNext And foundFeed Is Nothing
+            Dim topFeed As C_GetFeedData = CType(enumFeeds.Current, DictionaryEntry).Value
+            If TypeOf (topFeed) Is C_GetFeedGroupData Then
+                foundFeed = CType(topFeed, C_GetFeedGroupData).F_GetFeedDataWithURL(strURL)
             End If
         End While
-        Return g
+        Return foundFeed
     End Function
     ''' <summary>
     ''' Depth-first search in node order, returning the first node whose Tag equals strURL exactly
@@ -93,20 +93,20 @@ Partial Public Class Form_Main
     ''' searched. Returns Nothing when nothing matches.
     ''' </summary>
     Public Function F_Feeds_GetTreeNode(ByVal strURL As String, Optional ByVal parent As TreeNode = Nothing) As TreeNode
-        Dim E As IEnumerator
+        Dim enumNodes As IEnumerator
         If parent Is Nothing Then
-            E = TreeView_Feeds.Nodes.GetEnumerator
+            enumNodes = TreeView_Feeds.Nodes.GetEnumerator
         Else
-            E = parent.Nodes.GetEnumerator
+            enumNodes = parent.Nodes.GetEnumerator
         End If
         Dim Node As TreeNode
-        While Node Is Nothing And E.MoveNext
-            Dim g As TreeNode
-            g = CType(E.Current, TreeNode)
-            If Not g.Tag Is Nothing AndAlso CType(g.Tag, String).Equals(strURL) Then
-                Node = CType(E.Current, TreeNode)
+        While Node Is Nothing And enumNodes.MoveNext
+            Dim childNode As TreeNode
+            childNode = CType(enumNodes.Current, TreeNode)
+            If Not childNode.Tag Is Nothing AndAlso CType(childNode.Tag, String).Equals(strURL) Then
+                Node = CType(enumNodes.Current, TreeNode)
             Else
-                Node = F_Feeds_GetTreeNode(strURL, g)
+                Node = F_Feeds_GetTreeNode(strURL, childNode)
             End If
         End While
         Return Node
@@ -122,13 +122,13 @@ Partial Public Class Form_Main
         parent = Nothing
         Dim Form As New Form_SelectGroup
         Form.FormMain = Me
-        Dim A As C_GetFeedData
-        A = F_Feeds_GetFeed(strURL)
+        Dim feedAtURL As C_GetFeedData
+        feedAtURL = F_Feeds_GetFeed(strURL)
         ' Preselects the group that already holds the feed at strURL. If that feed has no group,
         ' or strURL names a group or nothing known, strURL itself is preselected.
-        If (Not TypeOf A Is C_GetFeedGroupData) AndAlso Not A Is Nothing Then
-            If Not A.m_group Is Nothing Then
-                Form.m_CurChannel = A.m_group.F_GetFeedURL
+        If (Not TypeOf feedAtURL Is C_GetFeedGroupData) AndAlso Not feedAtURL Is Nothing Then
+            If Not feedAtURL.m_group Is Nothing Then
+                Form.m_CurChannel = feedAtURL.m_group.F_GetFeedURL
             Else
                 Form.m_CurChannel = strURL
             End If
@@ -243,20 +243,20 @@ Partial Public Class Form_Main
                         If F_Headlines_CheckForNewFeedHeadlines2 > 0 Then
                             Feed.F_FeedUpdateHTMLfile()
 
-                            Dim i As Integer
+                            Dim intMode As Integer
 
-                            i = Feed.m_nPopup
+                            intMode = Feed.m_nPopup
 
                             ' A per-feed value of -1 means the global "ShowPopup" option is used,
                             ' defaulting to 1.
-                            If i = -1 Then
-                                i = Common.C_RegistryEdit1.getIntOption("ShowPopup", 1)
+                            If intMode = -1 Then
+                                intMode = Common.C_RegistryEdit1.getIntOption("ShowPopup", 1)
                             End If
 
                             ' Mode 1 always queues new headlines for the pop-up. Mode 2 queues
                             ' them when the form is hidden or minimised. Mode 3 queues them only
                             ' when the form is hidden.
-                            If i = 1 OrElse (i = 3 AndAlso form.Visible = False) OrElse (i = 2 AndAlso (form.Visible = False OrElse form.WindowState = FormWindowState.Minimized)) Then
+                            If intMode = 1 OrElse (intMode = 3 AndAlso form.Visible = False) OrElse (intMode = 2 AndAlso (form.Visible = False OrElse form.WindowState = FormWindowState.Minimized)) Then
                                 form.m_arNewHeadlines.AddRange(Feed.m_arNewHeadlines.ToArray)
                             End If
                         End If
@@ -297,8 +297,8 @@ Partial Public Class Form_Main
     ''' </summary>
     Public Function F_RemoveSpecialLineCHRs(ByVal txt As String) As String
         Dim strText As New System.Text.StringBuilder(Len(txt))
-        For Each A As Char In txt.ToCharArray
-            Select Case A
+        For Each ch As Char In txt.ToCharArray
+            Select Case ch
                 Case Chr(&H0)
                 Case Chr(&H8)
                 Case Chr(&H9)
@@ -306,7 +306,7 @@ Partial Public Class Form_Main
                 Case Chr(&HB)
                 Case Chr(&HD)
                 Case Else
-                    strText.Append(A)
+                    strText.Append(ch)
             End Select
         Next
         Return strText.ToString
@@ -322,14 +322,14 @@ Partial Public Class Form_Main
         Dim et As Integer
         Dim i As Integer
         Dim j As Integer
-        Dim g As String
+        Dim strTag As String
 
         st = InStr(strText, "<")
         et = InStr(strText, ">")
 
         While st > 0 And et >= 0 And et > st And Len(strText) - st >= et - st - 1
-            g = Mid(strText, st, et - st + 1)
-            strText = Replace(strText, g, "")
+            strTag = Mid(strText, st, et - st + 1)
+            strText = Replace(strText, strTag, "")
 
             st = InStr(strText, "<")
             et = InStr(strText, ">")
@@ -345,7 +345,7 @@ Partial Public Class Form_Main
     End Sub
 
     Private Sub MenuItem_MF_AddFeed_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_AddFeed.Click
-        Dim x As Boolean
+        Dim bGroupSelected As Boolean
         Dim bCancel As Boolean = False
 
         Dim strURL As String = ""
@@ -357,7 +357,7 @@ Partial Public Class Form_Main
             Feed = Common.C_FeedEdit1.F_GetFeedWithURL(strURL)
         End If
 
-        x = True
+        bGroupSelected = True
         Dim Form As New Form_AddFeed
         Form.ShowDialog()
 
@@ -370,10 +370,10 @@ Partial Public Class Form_Main
         End If
 
         If bCancel = False AndAlso Not Form.Feed Is Nothing Then
-            x = S_Feeds_GetFeedGroup(Feed, strURL)
+            bGroupSelected = S_Feeds_GetFeedGroup(Feed, strURL)
         End If
 
-        If x = True AndAlso Not Form.Feed Is Nothing Then
+        If bGroupSelected = True AndAlso Not Form.Feed Is Nothing Then
             If Common.C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False) = False Then
                 Form.Feed.m_bAutoUpdateTitle = Common.C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False)
             Else

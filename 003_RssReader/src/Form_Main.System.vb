@@ -746,7 +746,7 @@ Partial Public Class Form_Main
 
     Public Shared Function F_System_GetProxy(ByVal strURL As String) As WebProxy
 
-        Dim w As WebProxy
+        Dim myProxy As WebProxy
         Dim strUser As String
         Dim strPassword As String
 
@@ -757,7 +757,7 @@ Partial Public Class Form_Main
             ' a manual proxy.
             Try
                 ' Get info
-                w = New WebProxy( _
+                myProxy = New WebProxy( _
                     Common.C_RegistryEdit1.getStringOption("ProxyAddress", ""), _
                     Common.C_RegistryEdit1.getIntOption("ProxyPort", 8080))
                 ' Check for autentication
@@ -767,30 +767,30 @@ Partial Public Class Form_Main
                         ' The stored password is kept encrypted and is decrypted only when
                         ' building the credential.
                         strPassword = Common.C_Crypto1.F_Decrypt(Common.C_RegistryEdit1.getStringOption("ProxyPassword", ""))
-                        w.Credentials = New NetworkCredential(strUser, strPassword)
+                        myProxy.Credentials = New NetworkCredential(strUser, strPassword)
                     End If
                     ' Check bypass option when local
                     If Common.C_RegistryEdit1.getBooleanOption("ProxyLocal", False) = True Then
-                        w.BypassProxyOnLocal = True
+                        myProxy.BypassProxyOnLocal = True
                     End If
                 Else
-                    w = System.Net.WebProxy.GetDefaultProxy
+                    myProxy = System.Net.WebProxy.GetDefaultProxy
                 End If
             Catch ex As Exception
                 ' Any failure while building the proxy, such as a malformed address, falls back to
                 ' the default proxy in auto mode. Otherwise no proxy is used.
                 If Common.C_RegistryEdit1.getBooleanOption("ProxyAuto", True) = True Then
-                    w = System.Net.WebProxy.GetDefaultProxy
+                    myProxy = System.Net.WebProxy.GetDefaultProxy
                 Else
-                    w = Nothing
+                    myProxy = Nothing
                 End If
             End Try
         Else
             ' When the Proxy option is off, Nothing is returned.
-            w = Nothing
+            myProxy = Nothing
         End If
 
-        Return w
+        Return myProxy
 
     End Function
 
