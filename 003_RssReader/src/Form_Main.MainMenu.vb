@@ -340,7 +340,7 @@ Partial Public Class Form_Main
 
 #End Region
 
-    Private Sub MenuItem_MF_GetNewHeadlines_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_GetAllNewHeadlines.Click, MenuItem_S_GetAllNewHeadlines.Click
+    Private Sub MenuItem_MF_GetAllNewHeadlines_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_MF_GetAllNewHeadlines.Click, MenuItem_S_GetAllNewHeadlines.Click
         S_Headlines_BackgroundCheckForNewHeadlines(False, Nothing)
     End Sub
 
