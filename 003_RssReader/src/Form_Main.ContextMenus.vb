@@ -555,7 +555,7 @@ Partial Public Class Form_Main
         Else
             For Each EachItem As ListViewItem In ListView_Headlines.SelectedItems
                 EachItem.Font = FontHeadlinesRead
-                ' SubItems(7) holds the key that C_GetFeedData uses to look up a headline. The
+                ' SubItems(HEADLINE_MD5_SUBITEM) holds the key that C_GetFeedData uses to look up a headline. The
                 ' same column is used in every headline command.
                 Dim headline As C_Headline = feed.F_GetHeadline(EachItem.SubItems(HEADLINE_MD5_SUBITEM).Text)
                 ' Important headlines keep the important colour whether they are read or unread.

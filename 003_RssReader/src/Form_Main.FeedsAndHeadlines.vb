@@ -580,7 +580,7 @@ Partial Public Class Form_Main
                 ' stay as they were.
                 If (ListView_Headlines.SelectedItems.Count = 1) Then
                     Dim item As ListViewItem = ListView_Headlines.SelectedItems(0)
-                    ' SubItems(7) holds the headline's MD5 key, the same value
+                    ' SubItems(HEADLINE_MD5_SUBITEM) holds the headline's MD5 key, the same value
                     ' S_Headlines_Select matches. The list items need at least eight subitems.
                     Dim curHeadline As C_Headline = _
                         curFeed.F_GetHeadline(item.SubItems(HEADLINE_MD5_SUBITEM).Text)

@@ -225,8 +225,6 @@ Partial Public Class Form_Main
                     intHeadlineToView = 9
                 End If
             ElseIf e.Button.Tag Is "Browser2" Then
-                ' 10 here is the button number that Case 10 below opens in the
-                ' external browser.
                 If intButton = 10 Then
                     intHeadlineToView = intLastButton
                     S_System_SwitchToolbarButtons(intLastButton)
