@@ -484,39 +484,39 @@ Partial Public Class Form_Options
 
 #Region "Feeds and groups color"
 
-  Private Sub Button_GroupsAndFeeds_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeeds.Click
+  Private Sub Button_GroupsAndFeeds_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeeds.Click
     intType = 0
     ' Code 0 opens the font dialog for the whole groups and feeds area.
     F_SelectFonts(TextBox_GroupsAndFeeds.Font, TextBox_GroupsAndFeeds.ForeColor, False, True)
   End Sub
 
-  Private Sub Button_GroupsRead_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsRead.Click
+  Private Sub Button_GroupsRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsRead.Click
     intType = 1
     F_SelectFonts(TextBox_GroupsRead.Font, TextBox_GroupsRead.ForeColor, True, False)
   End Sub
 
-  Private Sub Button_GroupsUnread_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsUnread.Click
+  Private Sub Button_GroupsUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsUnread.Click
     intType = 2
     F_SelectFonts(TextBox_GroupsUnread.Font, TextBox_GroupsUnread.ForeColor, True, False)
   End Sub
 
-  Private Sub Button_GroupsAndFeedsUnfocused_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeedsUnfocused.Click
+  Private Sub Button_GroupsAndFeedsUnfocused_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeedsUnfocused.Click
     intType = 3
     ' The starting colour is the background colour, because code 3 sets BackColor.
     F_SelectFonts(TextBox_GroupsAndFeedsUnfocused.Font, TextBox_GroupsAndFeedsUnfocused.BackColor, True, False)
   End Sub
 
-  Private Sub Button_FeedsRead_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsRead.Click
+  Private Sub Button_FeedsRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsRead.Click
     intType = 4
     F_SelectFonts(Textbox_FeedsRead.Font, Textbox_FeedsRead.ForeColor, True, False)
   End Sub
 
-  Private Sub Button_FeedsUnread_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsUnread.Click
+  Private Sub Button_FeedsUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsUnread.Click
     intType = 5
     F_SelectFonts(TextBox_FeedsUnread.Font, TextBox_FeedsUnread.ForeColor, True, False)
   End Sub
 
-  Private Sub Button_FeedsFailed_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsFailed.Click
+  Private Sub Button_FeedsFailed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsFailed.Click
     intType = 6
     F_SelectFonts(TextBox_FeedsFailed.Font, TextBox_FeedsFailed.ForeColor, True, False)
   End Sub
@@ -525,12 +525,12 @@ Partial Public Class Form_Options
 
 #Region "Headlines color"
 
-  Private Sub Button_HeadlinesRead_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesRead.Click
+  Private Sub Button_HeadlinesRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesRead.Click
     intType = 7
     F_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.ForeColor, False, True)
   End Sub
 
-  Private Sub Button_HeadlinesUnread_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesUnread.Click
+  Private Sub Button_HeadlinesUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesUnread.Click
     intType = 8
     F_SelectFonts(TextBox_HeadlinesUnread.Font, TextBox_HeadlinesUnread.ForeColor, False, True)
   End Sub
