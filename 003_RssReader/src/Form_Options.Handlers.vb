@@ -402,7 +402,7 @@ Partial Public Class Form_Options
       Else
         dlgFonts.ShowColor = False
       End If
-      ' With Apply shown, FontDialog1_Apply previews a choice before the dialog closes.
+      ' With Apply shown, FontDialog_Options_Apply previews a choice before the dialog closes.
       dlgFonts.ShowApply = True
       dlgFonts.ShowDialog()
       ' Runs whatever the dialog returned, so on Cancel the font set above is applied again.
@@ -416,7 +416,7 @@ Partial Public Class Form_Options
   ''' Applies the current choice while the font dialog is still open, using the intType that was set
   ''' before it opened.
   ''' </summary>
-  Private Sub FontDialog1_Apply(ByVal sender As Object, ByVal e As System.EventArgs) Handles FontDialog_Options.Apply
+  Private Sub FontDialog_Options_Apply(ByVal sender As Object, ByVal e As System.EventArgs) Handles FontDialog_Options.Apply
     S_ApplyFont()
   End Sub
 
