@@ -292,7 +292,7 @@ Partial Public Class Form_Options
   ''' True a font dialog opens. ObjForeColor is only the starting colour and may be a background
   ''' colour.
   ''' </summary>
-  Private Sub F_SelectFonts(ByVal ObjFont As Font, ByVal ObjForeColor As Color, ByVal boolColor As Boolean, ByVal boolFont As Boolean)
+  Private Sub S_SelectFonts(ByVal ObjFont As Font, ByVal ObjForeColor As Color, ByVal boolColor As Boolean, ByVal boolFont As Boolean)
 
     If (boolFont = False) Then
       Dim dlgColors As ColorDialog = ColorDialog_Options
@@ -487,38 +487,38 @@ Partial Public Class Form_Options
   Private Sub Button_GroupsAndFeeds_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeeds.Click
     intType = 0
     ' Code 0 opens the font dialog for the whole groups and feeds area.
-    F_SelectFonts(TextBox_GroupsAndFeeds.Font, TextBox_GroupsAndFeeds.ForeColor, False, True)
+    S_SelectFonts(TextBox_GroupsAndFeeds.Font, TextBox_GroupsAndFeeds.ForeColor, False, True)
   End Sub
 
   Private Sub Button_GroupsRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsRead.Click
     intType = 1
-    F_SelectFonts(TextBox_GroupsRead.Font, TextBox_GroupsRead.ForeColor, True, False)
+    S_SelectFonts(TextBox_GroupsRead.Font, TextBox_GroupsRead.ForeColor, True, False)
   End Sub
 
   Private Sub Button_GroupsUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsUnread.Click
     intType = 2
-    F_SelectFonts(TextBox_GroupsUnread.Font, TextBox_GroupsUnread.ForeColor, True, False)
+    S_SelectFonts(TextBox_GroupsUnread.Font, TextBox_GroupsUnread.ForeColor, True, False)
   End Sub
 
   Private Sub Button_GroupsAndFeedsUnfocused_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_GroupsAndFeedsUnfocused.Click
     intType = 3
     ' The starting colour is the background colour, because code 3 sets BackColor.
-    F_SelectFonts(TextBox_GroupsAndFeedsUnfocused.Font, TextBox_GroupsAndFeedsUnfocused.BackColor, True, False)
+    S_SelectFonts(TextBox_GroupsAndFeedsUnfocused.Font, TextBox_GroupsAndFeedsUnfocused.BackColor, True, False)
   End Sub
 
   Private Sub Button_FeedsRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsRead.Click
     intType = 4
-    F_SelectFonts(Textbox_FeedsRead.Font, Textbox_FeedsRead.ForeColor, True, False)
+    S_SelectFonts(Textbox_FeedsRead.Font, Textbox_FeedsRead.ForeColor, True, False)
   End Sub
 
   Private Sub Button_FeedsUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsUnread.Click
     intType = 5
-    F_SelectFonts(TextBox_FeedsUnread.Font, TextBox_FeedsUnread.ForeColor, True, False)
+    S_SelectFonts(TextBox_FeedsUnread.Font, TextBox_FeedsUnread.ForeColor, True, False)
   End Sub
 
   Private Sub Button_FeedsFailed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsFailed.Click
     intType = 6
-    F_SelectFonts(TextBox_FeedsFailed.Font, TextBox_FeedsFailed.ForeColor, True, False)
+    S_SelectFonts(TextBox_FeedsFailed.Font, TextBox_FeedsFailed.ForeColor, True, False)
   End Sub
 
 #End Region
@@ -527,28 +527,28 @@ Partial Public Class Form_Options
 
   Private Sub Button_HeadlinesRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesRead.Click
     intType = 7
-    F_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.ForeColor, False, True)
+    S_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.ForeColor, False, True)
   End Sub
 
   Private Sub Button_HeadlinesUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesUnread.Click
     intType = 8
-    F_SelectFonts(TextBox_HeadlinesUnread.Font, TextBox_HeadlinesUnread.ForeColor, False, True)
+    S_SelectFonts(TextBox_HeadlinesUnread.Font, TextBox_HeadlinesUnread.ForeColor, False, True)
   End Sub
 
   Private Sub Button_HeadlinesNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesNew.Click
     intType = 9
-    F_SelectFonts(TextBox_HeadlinesNew.Font, TextBox_HeadlinesNew.ForeColor, False, True)
+    S_SelectFonts(TextBox_HeadlinesNew.Font, TextBox_HeadlinesNew.ForeColor, False, True)
   End Sub
 
   Private Sub Button_HeadlinesUnfocused_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesUnfocused.Click
     intType = 10
     ' The starting colour is the background colour, because code 10 sets BackColor.
-    F_SelectFonts(TextBox_HeadlinesUnfocused.Font, TextBox_HeadlinesUnfocused.BackColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesUnfocused.Font, TextBox_HeadlinesUnfocused.BackColor, True, False)
   End Sub
 
   Private Sub Button_HeadlinesImportant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesImportant.Click
     intType = 11
-    F_SelectFonts(TextBox_HeadlinesImportant.Font, TextBox_HeadlinesImportant.ForeColor, False, True)
+    S_SelectFonts(TextBox_HeadlinesImportant.Font, TextBox_HeadlinesImportant.ForeColor, False, True)
   End Sub
 
 #End Region
@@ -557,55 +557,55 @@ Partial Public Class Form_Options
 
   Private Sub Button_PreviewFeedTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewFeedTitle.Click
     intType = 12
-    F_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.ForeColor, False, True)
+    S_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.ForeColor, False, True)
   End Sub
 
   Private Sub Button_PreviewFeedTitleBgColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewFeedTitleBgColor.Click
     intType = 13
     ' Code 13 changes the background of the preview feed title, so it starts from BackColor; code
     ' 12 changes its font.
-    F_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.BackColor, True, False)
+    S_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.BackColor, True, False)
   End Sub
 
   Private Sub Button_PreviewTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewTitle.Click
     intType = 14
-    F_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.ForeColor, False, True)
+    S_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.ForeColor, False, True)
   End Sub
 
   Private Sub Button_PreviewDescription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewDescription.Click
     intType = 15
-    F_SelectFonts(TextBox_PreviewDescription.Font, TextBox_PreviewDescription.ForeColor, False, True)
+    S_SelectFonts(TextBox_PreviewDescription.Font, TextBox_PreviewDescription.ForeColor, False, True)
   End Sub
 
   Private Sub Button_PreviewDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewDetails.Click
     intType = 16
-    F_SelectFonts(TextBox_PreviewDetails.Font, TextBox_PreviewDetails.ForeColor, False, True)
+    S_SelectFonts(TextBox_PreviewDetails.Font, TextBox_PreviewDetails.ForeColor, False, True)
   End Sub
 
   Private Sub Button_PreviewLinks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewLinks.Click
     intType = 17
-    F_SelectFonts(TextBox_PreviewLinks.Font, TextBox_PreviewLinks.ForeColor, False, True)
+    S_SelectFonts(TextBox_PreviewLinks.Font, TextBox_PreviewLinks.ForeColor, False, True)
   End Sub
 
   Private Sub Button_FeedsBgColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FeedsBgColor.Click
     intType = 18
     ' Code 18 starts from the groups and feeds background colour and applies it to every sample
     ' box in that area.
-    F_SelectFonts(TextBox_GroupsAndFeeds.Font, TextBox_GroupsAndFeeds.BackColor, True, False)
+    S_SelectFonts(TextBox_GroupsAndFeeds.Font, TextBox_GroupsAndFeeds.BackColor, True, False)
   End Sub
 
   Private Sub Button_HeadlinesBgColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesBgColor.Click
     intType = 19
     ' Code 19 uses the read headline box's background as the starting colour for all headline
     ' boxes.
-    F_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.BackColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.BackColor, True, False)
   End Sub
 
   Private Sub Button_PreviewBgColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewBgColor.Click
     intType = 20
     ' Code 20 uses the preview title box's background as the starting colour for all preview
     ' boxes.
-    F_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.BackColor, True, False)
+    S_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.BackColor, True, False)
   End Sub
 
 #End Region
@@ -614,42 +614,42 @@ Partial Public Class Form_Options
 
   Private Sub Button_HeadlinesReadColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesReadColor.Click
     intType = 21
-    F_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.ForeColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesRead.Font, TextBox_HeadlinesRead.ForeColor, True, False)
   End Sub
 
   Private Sub Button_HeadlinesUnreadColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesUnreadColor.Click
     intType = 22
-    F_SelectFonts(TextBox_HeadlinesUnread.Font, TextBox_HeadlinesUnread.ForeColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesUnread.Font, TextBox_HeadlinesUnread.ForeColor, True, False)
   End Sub
 
   Private Sub Button_HeadlinesNewColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesNewColor.Click
     intType = 23
-    F_SelectFonts(TextBox_HeadlinesNew.Font, TextBox_HeadlinesNew.ForeColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesNew.Font, TextBox_HeadlinesNew.ForeColor, True, False)
   End Sub
 
   Private Sub Button_HeadlinesImportantColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_HeadlinesImportantColor.Click
     intType = 24
-    F_SelectFonts(TextBox_HeadlinesImportant.Font, TextBox_HeadlinesImportant.ForeColor, True, False)
+    S_SelectFonts(TextBox_HeadlinesImportant.Font, TextBox_HeadlinesImportant.ForeColor, True, False)
   End Sub
 
   Private Sub Button_PreviewFeedTitleColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewFeedTitleColor.Click
     intType = 25
-    F_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.ForeColor, True, False)
+    S_SelectFonts(TextBox_PreviewFeedTitle.Font, TextBox_PreviewFeedTitle.ForeColor, True, False)
   End Sub
 
   Private Sub Button_PreviewTitleColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewTitleColor.Click
     intType = 26
-    F_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.ForeColor, True, False)
+    S_SelectFonts(TextBox_PreviewTitle.Font, TextBox_PreviewTitle.ForeColor, True, False)
   End Sub
 
   Private Sub Button_PreviewDescriptionColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewDescriptionColor.Click
     intType = 27
-    F_SelectFonts(TextBox_PreviewDescription.Font, TextBox_PreviewDescription.ForeColor, True, False)
+    S_SelectFonts(TextBox_PreviewDescription.Font, TextBox_PreviewDescription.ForeColor, True, False)
   End Sub
 
   Private Sub Button_PreviewDetailsColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewDetailsColor.Click
     intType = 28
-    F_SelectFonts(TextBox_PreviewDetails.Font, TextBox_PreviewDetails.ForeColor, True, False)
+    S_SelectFonts(TextBox_PreviewDetails.Font, TextBox_PreviewDetails.ForeColor, True, False)
   End Sub
 
 #End Region

@@ -15,7 +15,7 @@ Partial Public Class Form_Options
 
     Private Sub Button_PreviewLinksColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PreviewLinksColor.Click
         intType = 29
-        F_SelectFonts(TextBox_PreviewLinks.Font, TextBox_PreviewLinks.ForeColor, True, False)
+        S_SelectFonts(TextBox_PreviewLinks.Font, TextBox_PreviewLinks.ForeColor, True, False)
     End Sub
 
     ''' <summary>
