@@ -230,7 +230,7 @@ Public Class Form_AddFeed
         End If
     End Sub
 
-    Private Sub Form_AddChannel_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Form_AddFeed_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Terminate_Thread(True)
     End Sub
 
