@@ -270,10 +270,10 @@ Partial Public Class Form_Options
   ''' </summary>
   Private Sub S_LoadShow()
     ComboBox_ShowPopup.Items.Clear()
-    ComboBox_ShowPopup.Items.Add(New UpdateItem("Never", 0))
-    ComboBox_ShowPopup.Items.Add(New UpdateItem("Always", 1))
-    ComboBox_ShowPopup.Items.Add(New UpdateItem("System tray and minimized only", 2))
-    ComboBox_ShowPopup.Items.Add(New UpdateItem("System tray only", 3))
+    ComboBox_ShowPopup.Items.Add(New UpdateItem("Never", SHOW_HEADLINE_NEVER))
+    ComboBox_ShowPopup.Items.Add(New UpdateItem("Always", SHOW_HEADLINE_ALWAYS))
+    ComboBox_ShowPopup.Items.Add(New UpdateItem("System tray and minimized only", SHOW_HEADLINE_TRAY_MINIMIZED))
+    ComboBox_ShowPopup.Items.Add(New UpdateItem("System tray only", SHOW_HEADLINE_TRAY))
     Dim i As Integer
     For i = 0 To (ComboBox_ShowPopup.Items.Count - 1)
       If (m_nShow = CType(ComboBox_ShowPopup.Items(i), UpdateItem).m_nValue) Then

@@ -31,28 +31,28 @@ Partial Public Class Form_Options
 
             CheckBox_CheckVersion.Checked = C_RegistryEdit1.getBooleanOption("CheckVersion", True)
 
-            m_nWayToMinimize = C_RegistryEdit1.getIntOption("WayToMinimize", 0)
+            m_nWayToMinimize = C_RegistryEdit1.getIntOption("WayToMinimize", DEFAULT_WAY_TO_MINIMIZE)
 
             CheckBox_ShowSystemTrayWarning.Checked = C_RegistryEdit1.getBooleanOption("ShowTrayWarning", True)
 
             CheckBox_CheckUpdateTitle.Checked = C_RegistryEdit1.getBooleanOption("CheckUpdateTitle", False)
 
 
-            m_nCheckPeriod = C_RegistryEdit1.getIntOption("CheckPeriod", 60)
+            m_nCheckPeriod = C_RegistryEdit1.getIntOption("CheckPeriod", DEFAULT_CHECK_PERIOD)
 
             m_nPeriod = C_RegistryEdit1.getIntOption("StoragePeriod", DEFAULT_PERIOD)
 
-            m_nShow = C_RegistryEdit1.getIntOption("ShowPopup", 1)
+            m_nShow = C_RegistryEdit1.getIntOption("ShowPopup", SHOW_HEADLINE_ALWAYS)
 
-            m_nPopupPeriod = C_RegistryEdit1.getIntOption("PopupPeriod", 60)
+            m_nPopupPeriod = C_RegistryEdit1.getIntOption("PopupPeriod", DEFAULT_POPUP_PERIOD)
 
-            intBrowser = C_RegistryEdit1.getIntOption("Browser", 0)
+            intBrowser = C_RegistryEdit1.getIntOption("Browser", DEFAULT_BROWSER)
 
             CheckBox_ShowPopupG.Checked = C_RegistryEdit1.getBooleanOption("ShowPopupG", False)
 
             ' Stored values other than 0, 1 or 2 match no case, so the three sound boxes and
             ' intSound keep whatever they held before.
-            Select Case C_RegistryEdit1.getIntOption("Sound", 0)
+            Select Case C_RegistryEdit1.getIntOption("Sound", DEFAULT_SOUND)
                 Case 0
                     CheckBox_WAVFile.Checked = True
                     CheckBox_PCBeep.Checked = False
@@ -265,7 +265,7 @@ Partial Public Class Form_Options
             CheckBox_BrowserStatus.Checked = C_RegistryEdit1.getBooleanOption("BrowserStatus", True)
 
             'style sheet
-            m_nStyleSheet = C_RegistryEdit1.getIntOption("StyleSheet", 0)
+            m_nStyleSheet = C_RegistryEdit1.getIntOption("StyleSheet", DEFAULT_STYLESHEET)
             CheckBox_UseCustomStyleSheet.Checked = C_RegistryEdit1.getBooleanOption("CustomStyleSheet", False)
             ' The style-sheet list and the custom file controls are never enabled together. A
             ' custom style sheet disables the list, and the default enables it.
