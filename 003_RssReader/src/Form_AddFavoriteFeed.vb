@@ -204,7 +204,7 @@ Public Class Form_AddFavoriteFeed
             ' its flag being set True and False, so keep that pairing for any further reset.
             FormMain.boolTypeFilter = True
             FormMain.ComboBox_TypeFilter.SelectedIndex = 0
-            intTypeFilter = 0
+            intTypeFilter = filterType.ALL
             FormMain.boolTypeFilter = False
             FormMain.boolKeywordFilter = True
             FormMain.TextBox_Keyword.Text = ""

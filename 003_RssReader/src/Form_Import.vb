@@ -100,7 +100,7 @@ Public Class Form_Import
         ' directly.
         FormMain.boolTypeFilter = True
         FormMain.ComboBox_TypeFilter.SelectedIndex = 0
-        intTypeFilter = 0
+        intTypeFilter = filterType.ALL
         FormMain.boolTypeFilter = False
         FormMain.boolKeywordFilter = True
         FormMain.TextBox_Keyword.Text = ""
