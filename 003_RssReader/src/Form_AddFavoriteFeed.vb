@@ -303,13 +303,13 @@ Public Class Form_AddFavoriteFeed
     Public Function F_GetFeed(ByVal form As Form_AddFavoriteFeed, ByVal strGroup As String, ByVal strURL As String, ByVal boolUseAuthentication As Boolean, ByVal strUserName As String, ByVal strPassword As String) As C_GetFeedData
         Dim feedAdded As C_GetFeedData = Nothing
         Dim strError As String = ""
-        Dim boolOk2 As Boolean = False
+        Dim boolConnectionOK As Boolean = False
         form.Label_Status.Text = "Checking " & strURL
-        form.Feed = C_FeedEdit1.F_CheckFeed(strURL, strError, boolOk2, boolUseAuthentication, strUserName, strPassword)
-        ' "wrong url" skips every other message. boolOk2 is tested before the error strings, so a
+        form.Feed = C_FeedEdit1.F_CheckFeed(strURL, strError, boolConnectionOK, boolUseAuthentication, strUserName, strPassword)
+        ' "wrong url" skips every other message. boolConnectionOK is tested before the error strings, so a
         ' failed check always shows the generic message.
         If strError <> "wrong url" Then
-            If boolOk2 = False Then
+            If boolConnectionOK = False Then
                 Beep()
                 MsgBox("Feed not found or connection failed", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
             ElseIf strError = "time out" Then

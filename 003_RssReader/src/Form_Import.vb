@@ -186,16 +186,16 @@ Public Class Form_Import
     ''' </summary>
     Function F_GetFeed(ByVal form As Form_Import, ByVal strGroup As String, ByVal strURL As String, ByVal boolUseAuthentication As Boolean, ByVal strUserName As String, ByVal strPassword As String) As C_GetFeedData
         Dim strErrorMessage As String = ""
-        Dim boolConnectionFailed As Boolean = False
+        Dim boolConnectionOK As Boolean = False
         Dim nResult As Integer
 
         form.Label_Status.Text = "Checking " + strURL
-        form.Feed = C_FeedEdit1.F_CheckFeed(strURL, strErrorMessage, boolConnectionFailed, boolUseAuthentication, strUserName, strPassword)
+        form.Feed = C_FeedEdit1.F_CheckFeed(strURL, strErrorMessage, boolConnectionOK, boolUseAuthentication, strUserName, strPassword)
 
         ' The message strings are compared exactly as F_CheckFeed returns them. "wrong url" is
         ' handled first, in the final Else.
         If strErrorMessage <> "wrong url" Then
-            If boolConnectionFailed = False Then
+            If boolConnectionOK = False Then
                 Beep()
                 MsgBox("Feed not found or connection failed", MsgBoxStyle.OKOnly, "RssReader - add a new feed failed")
             Else
@@ -505,10 +505,10 @@ Public Class Form_Import
         form_wait.Label_Message.Refresh()
 
         Dim xmldoc As XmlDocument
-        Dim boolConnectionFailed As Boolean
+        Dim boolConnectionOK As Boolean
         Dim strErrorMessage As String = "", strName As String = "", strValue As String = ""
 
-        xmldoc = F_ReceivePage(strAddress, strErrorMessage, boolConnectionFailed, strName, strValue)
+        xmldoc = F_ReceivePage(strAddress, strErrorMessage, boolConnectionOK, strName, strValue)
 
         If Not xmldoc Is Nothing Then
             Try
