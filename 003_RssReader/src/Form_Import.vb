@@ -220,10 +220,10 @@ Public Class Form_Import
                                 Else
                                     If strErrorMessage = "format error" Then
                                         Beep()
-                                        Dim form_addfeed_connection_failed As New Form_AddFeedFailed
-                                        form_addfeed_connection_failed.Label_Error.Text = "Feed is not a RSS or Atom feed"
-                                        form_addfeed_connection_failed.m_strURL = strURL
-                                        form_addfeed_connection_failed.ShowDialog()
+                                        Dim form_feedFailed As New Form_AddFeedFailed
+                                        form_feedFailed.Label_Error.Text = "Feed is not a RSS or Atom feed"
+                                        form_feedFailed.m_strURL = strURL
+                                        form_feedFailed.ShowDialog()
                                     Else
                                         If strErrorMessage = "format error" Then
                                             Beep()
@@ -233,19 +233,19 @@ Public Class Form_Import
                                             ' shown as XML error text.
                                             If strErrorMessage <> "ok" Then
                                                 Beep()
-                                                Dim form_addfeed_connection_failed As New Form_AddFeedFailed
-                                                form_addfeed_connection_failed.Label_Error.Text = "Feed contains a XML syntax error:" & vbCrLf & vbCrLf & strErrorMessage
-                                                form_addfeed_connection_failed.m_strURL = strURL
-                                                form_addfeed_connection_failed.ShowDialog()
+                                                Dim form_feedFailed As New Form_AddFeedFailed
+                                                form_feedFailed.Label_Error.Text = "Feed contains a XML syntax error:" & vbCrLf & vbCrLf & strErrorMessage
+                                                form_feedFailed.m_strURL = strURL
+                                                form_feedFailed.ShowDialog()
                                             Else
                                                 ' With "ok" but no feed object, the document is
                                                 ' treated as not RSS or Atom.
                                                 If form.Feed Is Nothing Then
                                                     Beep()
-                                                    Dim form_addfeed_connection_failed As New Form_AddFeedFailed
-                                                    form_addfeed_connection_failed.Label_Error.Text = "Feed has not a valid RSS or Atom format"
-                                                    form_addfeed_connection_failed.m_strURL = strURL
-                                                    form_addfeed_connection_failed.ShowDialog()
+                                                    Dim form_feedFailed As New Form_AddFeedFailed
+                                                    form_feedFailed.Label_Error.Text = "Feed has not a valid RSS or Atom format"
+                                                    form_feedFailed.m_strURL = strURL
+                                                    form_feedFailed.ShowDialog()
                                                 Else
                                                     'Do normal stuff with feed
 
