@@ -62,14 +62,14 @@ Public Class Form_Export
     ''' </summary>
     Public Sub S_Feeds_LoadFeeds(ByVal Feed As C_GetFeedData)
         Dim strLanguage As String
-        Dim strGroupX As String
+        Dim strTitle As String
         Dim strName As String
         Dim strURL As String
         strLanguage = Feed.m_strLanguage
-        strGroupX = Feed.m_strTitle
+        strTitle = Feed.m_strTitle
         strURL = Feed.F_GetFeedURL()
         If TypeOf (Feed) Is C_GetFeedGroupData Then
-            strGroup = strGroupX
+            strGroup = strTitle
             For Each FeedItem As C_GetFeedData In CType(Feed, C_GetFeedGroupData).m_childs.Values
                 S_Feeds_LoadFeeds(FeedItem)
             Next
@@ -82,7 +82,7 @@ Public Class Form_Export
                 .Items.Add("")
                 .Items(.Items.Count - 1).SubItems.Add(strLanguage)
                 .Items(.Items.Count - 1).SubItems.Add(strGroup)
-                .Items(.Items.Count - 1).SubItems.Add(strGroupX)
+                .Items(.Items.Count - 1).SubItems.Add(strTitle)
                 .Items(.Items.Count - 1).SubItems.Add(strURL)
             End With
         End If
