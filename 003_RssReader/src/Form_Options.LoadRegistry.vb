@@ -184,7 +184,7 @@ Partial Public Class Form_Options
             nStep = 28
             FontColorPreviewDescription = CType(cc.ConvertFromString(itc, CultureInfo, C_RegistryEdit1.getStringOption("FontColorPreviewDescription", cc.ConvertToString(itc, CultureInfo, TextBox_PreviewDescription.ForeColor))), Color)
 
-            nstep = 29
+            nStep = 29
             FontPreviewLinks = CType(fntCnv.ConvertFromString(itc, CultureInfo, C_RegistryEdit1.getStringOption("FontPreviewLinks", fntCnv.ConvertToString(itc, CultureInfo, TextBox_PreviewLinks.Font))), Font)
 
             nStep = 30
