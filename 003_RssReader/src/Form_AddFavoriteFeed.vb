@@ -351,11 +351,9 @@ Public Class Form_AddFavoriteFeed
                     strURL = "http://" & strURL
                 End If
                 form.Feed.F_SetURL(strURL)
-                Dim intError As Integer
-                intError = form.Feed.F_Parse("")
                 ' F_Parse returning -1 is reported as a feed without a title, and nothing is
                 ' added.
-                If intError <> -1 Then
+                If form.Feed.F_Parse("") <> -1 Then
 
                     ' The group is created before the feed is inserted, because
                     ' F_GetFeedWithURL(strGroup) below must find it. If the lookup does not return

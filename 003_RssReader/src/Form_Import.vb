@@ -187,7 +187,6 @@ Public Class Form_Import
     Function F_GetFeed(ByVal form As Form_Import, ByVal strGroup As String, ByVal strURL As String, ByVal boolUseAuthentication As Boolean, ByVal strUserName As String, ByVal strPassword As String) As C_GetFeedData
         Dim strErrorMessage As String = ""
         Dim boolConnectionOK As Boolean = False
-        Dim nResult As Integer
 
         form.Label_Status.Text = "Checking " + strURL
         form.Feed = C_FeedEdit1.F_CheckFeed(strURL, strErrorMessage, boolConnectionOK, boolUseAuthentication, strUserName, strPassword)
@@ -255,10 +254,9 @@ Public Class Form_Import
 
                                                     form.Feed.F_SetURL(strURL)
 
-                                                    nResult = form.Feed.F_Parse("")
                                                     ' A parse result of -1 is reported as a feed with no
                                                     ' title.
-                                                    If nResult <> -1 Then
+                                                    If form.Feed.F_Parse("") <> -1 Then
                                                         ' An empty group name adds the feed at the top level
                                                         ' with no group check.
                                                         If strGroup.Length > 0 Then
