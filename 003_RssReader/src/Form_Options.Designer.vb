@@ -702,7 +702,7 @@ Partial Class Form_Options
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.Label4.Location = New System.Drawing.Point(248, 24)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(DEFAULT_PERIOD, 16)
+        Me.Label4.Size = New System.Drawing.Size(30, 16)
         Me.Label4.TabIndex = 10
         Me.Label4.Text = "Port:"
         '
@@ -908,7 +908,7 @@ Partial Class Form_Options
         Me.TextBox_GroupsUnread.Location = New System.Drawing.Point(8, 24)
         Me.TextBox_GroupsUnread.Name = "TextBox_GroupsUnread"
         Me.TextBox_GroupsUnread.Size = New System.Drawing.Size(440, 20)
-        Me.TextBox_GroupsUnread.TabIndex = DEFAULT_PERIOD
+        Me.TextBox_GroupsUnread.TabIndex = 30
         Me.TextBox_GroupsUnread.Text = "Select group text font color"
         Me.TextBox_GroupsUnread.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
