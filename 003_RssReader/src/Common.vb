@@ -185,8 +185,8 @@ Module Common
                                 Try
 
                                     response = request.GetResponse
-                                Catch ex2 As Exception
-                                    If TypeOf ex2 Is WebException AndAlso CType(ex2, WebException).Response IsNot Nothing AndAlso CType(CType(ex2, WebException).Response, System.Net.HttpWebResponse).StatusCode = 401 Then
+                                Catch exRetry As Exception
+                                    If TypeOf exRetry Is WebException AndAlso CType(exRetry, WebException).Response IsNot Nothing AndAlso CType(CType(exRetry, WebException).Response, System.Net.HttpWebResponse).StatusCode = 401 Then
                                         MsgBox("Authentication failed")
                                     End If
                                 End Try
