@@ -5,16 +5,16 @@ Imports ICSharpCode.SharpZipLib.GZip
 Public Class C_WebCommunication
 
        Public Function F_ReceivePage(ByVal strURL As String, ByRef strStatus As String, ByRef bConnected As Boolean, ByRef boolUseAuthentication As Boolean, ByRef strUser As String, ByRef strPassword As String, ByVal boolShowError As Boolean, ByRef strLastModified As String, ByRef strEtag As String, Optional ByVal strTitle As String = "") As XmlDocument
-           Dim k As Integer, byteBuffer() As Byte, myWebStream As IO.Stream
+           Dim nStep As Integer, byteBuffer() As Byte, myWebStream As IO.Stream
            Dim myDoc As New XmlDocument, e As Exception
 
 		Try
-			k = 0
+			nStep = 0
 			bConnected = False
                myWebStream = F_GetWebStream(strURL, boolUseAuthentication, strUser, strPassword, strStatus, boolShowError, strLastModified, strEtag, strTitle)
 			If strStatus.Length = 0 Then
                    Dim readCharacterFirst As Integer
-                   k = 1
+                   nStep = 1
                    If myWebStream IsNot Nothing Then
                        Dim XMLStream As New IO.MemoryStream(1)
                        '----------------get first on real character----------------------
@@ -30,7 +30,7 @@ Public Class C_WebCommunication
                        End While
 
                        'New implementation May 2006
-                       k = 2
+                       nStep = 2
                        Try
                            ReDim byteBuffer(2048)
                            Dim bytesRead As Integer = -1
@@ -43,7 +43,7 @@ Public Class C_WebCommunication
                            strStatus = "time out"
                        End Try
 
-                       k = 3
+                       nStep = 3
 
                        ' Specify that the memory stream
                        ' read pointer is at the beginning
@@ -51,7 +51,7 @@ Public Class C_WebCommunication
                        ' reading
                        XMLStream.Seek(0, IO.SeekOrigin.Begin)
                        bConnected = True
-                       k = 4
+                       nStep = 4
                        Try
                            Dim xmlReader As New XmlTextReader(XMLStream)
                            ' With no resolver, loading never fetches an external DTD or entity.
@@ -61,7 +61,7 @@ Public Class C_WebCommunication
                            e = ex
                            strStatus = e.Message
                        End Try
-                       k = 5
+                       nStep = 5
                        XMLStream.Close()
                        myWebStream.Close()
                        XMLStream = Nothing
@@ -78,7 +78,7 @@ Public Class C_WebCommunication
                    strStatus = "The request was aborted: The request was canceled."
                Else
                    Beep()
-                   MsgBox("Error: " & k & " C_WebCommunication F_ReceivePage receiving data from website " & vbNewLine & e.Message, MsgBoxStyle.Critical, "RssReader")
+                   MsgBox("Error: " & nStep & " C_WebCommunication F_ReceivePage receiving data from website " & vbNewLine & e.Message, MsgBoxStyle.Critical, "RssReader")
                End If
                myDoc = New XmlDocument
            End Try
@@ -119,9 +119,9 @@ Public Class C_WebCommunication
                        e = ex
                        MsgBox("Error 1 F_GetWebStream", MsgBoxStyle.Critical, "RssReader")
                    End Try
-               Catch ex2 As WebException
+               Catch exWeb As WebException
                    Dim boolAuthOK As Boolean = False
-                   e = ex2
+                   e = exWeb
                    If InStr(e.Message.ToLower, "404") > 0 Then
                        strStatus = "404 not found error"
                    ElseIf InStr(e.Message.ToLower, "timed out") > 0 Then
@@ -134,15 +134,15 @@ Public Class C_WebCommunication
                        strStatus = "410 gone"
                    ElseIf InStr(e.Message.ToLower, "304") > 0 Then
                        strStatus = "304 not modified"
-                   ElseIf ex2.Status = WebExceptionStatus.TrustFailure Then
+                   ElseIf exWeb.Status = WebExceptionStatus.TrustFailure Then
                        strStatus = "security certificate error"
                    Else
                        strStatus = "connection"
                    End If
                    If boolShowError = True Then
                        'check if proxy authentication needed
-                       If Not ex2.Response Is Nothing Then
-                           If CType(ex2.Response, HttpWebResponse).StatusCode = HttpStatusCode.ProxyAuthenticationRequired AndAlso myWebRequest.Proxy IsNot Nothing Then
+                       If Not exWeb.Response Is Nothing Then
+                           If CType(exWeb.Response, HttpWebResponse).StatusCode = HttpStatusCode.ProxyAuthenticationRequired AndAlso myWebRequest.Proxy IsNot Nothing Then
                                Do
                                    form = New Form_ProxyAuthentication
                                    form.lblProxy.Text = myWebRequest.Proxy.GetProxy(New Uri(strURL)).ToString
@@ -159,7 +159,7 @@ Public Class C_WebCommunication
                                        Try
                                            myWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
                                            Exit Do
-                                       Catch ex3 As Exception
+                                       Catch exProxy As Exception
                                            Beep()
                                            MsgBox("Error wrong proxy user name or password for feed " & strURL, MsgBoxStyle.Critical, "RssReader")
                                        End Try
@@ -167,21 +167,21 @@ Public Class C_WebCommunication
                                        Exit Do
                                    End If
                                Loop
-                           ElseIf CType(ex2.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
+                           ElseIf CType(exWeb.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
                                Do
-                                   Dim form2 As New Form_HTTPAuthentication()
+                                   Dim formHTTPAuthentication As New Form_HTTPAuthentication()
                                    If strTitle.Length > 0 Then
-                                       form2.lblChannel.Text = strTitle
+                                       formHTTPAuthentication.lblChannel.Text = strTitle
                                    Else
-                                       form2.lblChannel.Text = strURL
+                                       formHTTPAuthentication.lblChannel.Text = strURL
                                    End If
-                                   form2.edtLogin.Text = strUser
-                                   form2.edtPassword.Text = strPassword
-                                   Dim authResult As DialogResult = form2.ShowDialog()
+                                   formHTTPAuthentication.edtLogin.Text = strUser
+                                   formHTTPAuthentication.edtPassword.Text = strPassword
+                                   Dim authResult As DialogResult = formHTTPAuthentication.ShowDialog()
                                    If authResult = DialogResult.OK Then
                                        boolUseAuthentication = True
-                                       strUser = form2.edtLogin.Text
-                                       strPassword = form2.edtPassword.Text
+                                       strUser = formHTTPAuthentication.edtLogin.Text
+                                       strPassword = formHTTPAuthentication.edtPassword.Text
                                        If strUser.Length > 0 AndAlso strPassword.Length > 0 Then
                                            strStatus = ""
                                            myWebResponse = Nothing
