@@ -143,15 +143,15 @@ Public Class C_RegistryEdit
     End Sub
 
     Public Function F_GetExpanded() As String
-        Dim iError As IEnumerator
+        Dim enumExpanded As IEnumerator
         Dim str As String = ""
-        iError = arrayKeyData.GetEnumerator
+        enumExpanded = arrayKeyData.GetEnumerator
 
-        While iError.MoveNext
+        While enumExpanded.MoveNext
             If str.Length > 0 Then
                 str += ","
             End If
-            str += CStr(iError.Current)
+            str += CStr(enumExpanded.Current)
         End While
 
         Return str
