@@ -160,11 +160,11 @@ Public Class C_GetFeedGroupData
             End If
 
 
-            Dim nDiffDays As Int32 = Common.intDateFilterMin
-            If nDiffDays = CInt(1) Then
+            Dim nDiffMinutes As Int32 = Common.intDateFilterMin
+            If nDiffMinutes = CInt(1) Then
                 Dim dtToday As New DateTime(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now))
 
-                nDiffDays = CInt(DateDiff(DateInterval.Minute, dtToday, Now))
+                nDiffMinutes = CInt(DateDiff(DateInterval.Minute, dtToday, Now))
             End If
 
 
@@ -216,7 +216,7 @@ Public Class C_GetFeedGroupData
                     End If
                     If Not bFilterSkip Then
                         If m_nDateFilterMin > 0 Then
-                            If DateDiff(DateInterval.Minute, dtPubDate, Now) > nDiffDays Then
+                            If DateDiff(DateInterval.Minute, dtPubDate, Now) > nDiffMinutes Then
                                 bFilterSkip = True
                             End If
                         End If
