@@ -247,19 +247,19 @@ Public Class C_Headline
                 End Try
             End If
 
-            Dim strDateTime As DateTime
+            Dim dtDateTime As DateTime
             If IsDate(m_strPubDate) Then
-                strDateTime = m_strPubDate
+                dtDateTime = m_strPubDate
                 If bOffset Then
-                    strDateTime = strDateTime.AddHours(-nHours)
+                    dtDateTime = dtDateTime.AddHours(-nHours)
                 End If
-                m_strPubDate = strDateTime.ToShortDateString & " " & strDateTime.ToShortTimeString
+                m_strPubDate = dtDateTime.ToShortDateString & " " & dtDateTime.ToShortTimeString
             Else
                 If m_strPubDate.Length = 29 Then
                     m_strPubDate = F_ConvertDate(m_strPubDate)
                     If IsDate(m_strPubDate) Then
-                        strDateTime = m_strPubDate
-                        m_strPubDate = strDateTime.ToShortDateString & " " & strDateTime.ToShortTimeString
+                        dtDateTime = m_strPubDate
+                        m_strPubDate = dtDateTime.ToShortDateString & " " & dtDateTime.ToShortTimeString
                     Else
                         m_strPubDate = ""
                     End If
@@ -267,8 +267,8 @@ Public Class C_Headline
                     If InStr(m_strPubDate.ToLower, "t", CompareMethod.Text) > 0 Then
                         m_strPubDate = F_ConvertDate_ISO8601(m_strPubDate)
                         If IsDate(m_strPubDate) Then
-                            strDateTime = m_strPubDate
-                            m_strPubDate = strDateTime.ToShortDateString & " " & strDateTime.ToShortTimeString
+                            dtDateTime = m_strPubDate
+                            m_strPubDate = dtDateTime.ToShortDateString & " " & dtDateTime.ToShortTimeString
                         Else
                             m_strPubDate = ""
                         End If
@@ -296,8 +296,8 @@ Public Class C_Headline
                 m_strDate = ""
             End If
             If IsDate(m_strDate) Then
-                strDateTime = m_strDate
-                m_strDate = strDateTime.ToShortDateString & " " & strDateTime.ToShortTimeString
+                dtDateTime = m_strDate
+                m_strDate = dtDateTime.ToShortDateString & " " & dtDateTime.ToShortTimeString
             Else
                 m_strDate = Now.ToShortDateString & " " & Now.ToShortTimeString
             End If
