@@ -361,16 +361,16 @@ Public Class C_GetFeedData
         Return CInt(nRet)
 
     End Function
-    Public Function F_GetHeadline(ByVal strTitle As String) As C_Headline
+    Public Function F_GetHeadline(ByVal strMD5 As String) As C_Headline
         Dim ni As Integer
         For ni = 0 To Me.Count - 1
             Dim Headline As C_Headline = Me.F_GetHeadlineAt(ni)
             Dim unicode As New System.Text.UnicodeEncoding()
             Dim MD5 As New System.Security.Cryptography.MD5CryptoServiceProvider()
             ' The key is an MD5 of the UTF-16 bytes of title + description + link, turned back
-            ' into an 8-character string with the same encoding. Callers must build strTitle this
+            ' into an 8-character string with the same encoding. Callers must build strMD5 this
             ' way, because it is not the plain title.
-            If unicode.GetString(MD5.ComputeHash(unicode.GetBytes(Headline.m_strTitle + Headline.m_strDescription + Headline.m_strURL))) = strTitle Then
+            If unicode.GetString(MD5.ComputeHash(unicode.GetBytes(Headline.m_strTitle + Headline.m_strDescription + Headline.m_strURL))) = strMD5 Then
                 Return Headline
             End If
         Next
