@@ -67,7 +67,7 @@ Public Class Form_About
     ''' Every close request, including the title-bar button, is cancelled and turned into a fade.
     ''' The Close call from Timer1_Tick comes back here at opacity 0 and is let through.
     ''' </summary>
-    Private Sub About_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Form_About_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         e.Cancel = True
         Timer1.Enabled = True
         If Me.Opacity <= 0 Then e.Cancel = False

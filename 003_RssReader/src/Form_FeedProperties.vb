@@ -11,7 +11,7 @@ Public Class Form_FeedProperties
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
-        AddHandler Me.Load, AddressOf ChanProperties_Load
+        AddHandler Me.Load, AddressOf Form_FeedProperties_Load
     End Sub
 
     Private Sub S_CheckForFeedImageWithTimer()
@@ -49,7 +49,7 @@ Public Class Form_FeedProperties
     ''' Fills the controls from the fields the caller set before ShowDialog, then starts the logo
     ''' check on m_tw2.
     ''' </summary>
-    Private Sub ChanProperties_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form_FeedProperties_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         loadUpdateCombo(feedUpdate)
         loadPeriod()
         loadShow()
@@ -306,7 +306,7 @@ Public Class Form_FeedProperties
 
     End Sub
 
-    Private Sub CheckBox_UseAuthentication_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_UseAuthentication.CheckStateChanged
+    Private Sub CheckBox_UseAuthentication_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_UseAuthentication.CheckStateChanged
 
         ' The login fields follow the checkbox through CheckStateChanged.
         TextBox_FeedUserName.Enabled = CheckBox_UseAuthentication.Checked
