@@ -358,7 +358,7 @@ Public Class C_GetFeedData
         Dim nRet = Me.Count
         Me.Clear()
 
-        Return CInt(nRet)
+        Return nRet
 
     End Function
     Public Function F_GetHeadline(ByVal strMD5 As String) As C_Headline

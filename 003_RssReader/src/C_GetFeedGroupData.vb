@@ -161,7 +161,7 @@ Public Class C_GetFeedGroupData
 
 
             Dim nDiffMinutes As Int32 = Common.intDateFilterMin
-            If nDiffMinutes = CInt(1) Then
+            If nDiffMinutes = 1 Then
                 Dim dtToday As New DateTime(Year(Now), Month(Now), Microsoft.VisualBasic.DateAndTime.Day(Now))
 
                 nDiffMinutes = CInt(DateDiff(DateInterval.Minute, dtToday, Now))

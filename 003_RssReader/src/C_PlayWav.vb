@@ -17,7 +17,7 @@ Public Class C_PlayWav
 
     Public Function PlayWAV(ByVal strFileName As String) As Boolean
         ' returns True on sucess
-        Return CBool((PlaySound(strFileName, 0, SND_ASYNC) <> 0))
+        Return (PlaySound(strFileName, 0, SND_ASYNC) <> 0)
 
     End Function
 
@@ -29,9 +29,9 @@ Public Class C_PlayWav
         ByVal BoolSynchronousMode As Boolean) As Boolean
         ' returns True on sucess
         If BoolSynchronousMode = True Then
-            Return CBool((PlaySound(strFileName, 0, 0) <> 0))
+            Return (PlaySound(strFileName, 0, 0) <> 0)
         Else
-            Return CBool((PlaySound(strFileName, 0, SND_ASYNC) <> 0))
+            Return (PlaySound(strFileName, 0, SND_ASYNC) <> 0)
         End If
     End Function
 
