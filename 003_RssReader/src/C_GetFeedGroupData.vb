@@ -50,8 +50,7 @@ Public Class C_GetFeedGroupData
 
     Public Function F_GetFeedDataWithURL(ByVal strURL As String) As C_GetFeedData
         Try
-            Dim data As C_GetFeedData = CType(m_childs(strURL), C_GetFeedData)
-            Return data
+            Return CType(m_childs(strURL), C_GetFeedData)
         Catch
             Return Nothing
         End Try

@@ -177,8 +177,7 @@ Public Class C_WebCommunication
                                    End If
                                    formHTTPAuthentication.edtLogin.Text = strUser
                                    formHTTPAuthentication.edtPassword.Text = strPassword
-                                   Dim authResult As DialogResult = formHTTPAuthentication.ShowDialog()
-                                   If authResult = DialogResult.OK Then
+                                   If formHTTPAuthentication.ShowDialog() = DialogResult.OK Then
                                        boolUseAuthentication = True
                                        strUser = formHTTPAuthentication.edtLogin.Text
                                        strPassword = formHTTPAuthentication.edtPassword.Text
@@ -239,8 +238,7 @@ Public Class C_WebCommunication
            Try
                ' Create the web request
                web = CType(WebRequest.Create(strURL), HttpWebRequest)
-               Dim userAgent As String = "RssReader/" & Application.ProductVersion & " (http://www.feedviewer.example) " & Environment.OSVersion.ToString()
-               web.UserAgent = userAgent
+               web.UserAgent = "RssReader/" & Application.ProductVersion & " (http://www.feedviewer.example) " & Environment.OSVersion.ToString()
 
                'Resource compression
                web.Headers("Accept-Encoding") = "gzip"
@@ -281,13 +279,11 @@ Public Class C_WebCommunication
        Public Function F_GetProxy(ByVal myWebRequest As HttpWebRequest, ByVal strURL As String) As HttpWebRequest
            Dim e As Exception
            Try
-               Dim myWebProxyAuto As System.Net.IWebProxy
                If Common.C_RegistryEdit1.getBooleanOption("Proxy", False) Then
                    'Dec 2008
                    'Option to preset autodetection
                    If Common.C_RegistryEdit1.getBooleanOption("ProxyAuto", Form_Options.DEFAULT_PROXYAUTO) Then
-                       myWebProxyAuto = Net.WebRequest.DefaultWebProxy
-                       myWebRequest.Proxy = myWebProxyAuto
+                       myWebRequest.Proxy = Net.WebRequest.DefaultWebProxy
                    Else
                        Dim myWebProxy As New System.Net.WebProxy(Common.C_RegistryEdit1.getStringOption("ProxyAddress", ""), Common.C_RegistryEdit1.getIntOption("ProxyPort", Form_Options.DEFAULT_PROXYPORT))
 
