@@ -113,7 +113,7 @@ Public Class C_FeedEdit
             doc.Save(strPath)
             bResult = True
         Catch ex As Exception
-            MsgBox("Can't save feeds to " & strPath & vbCrLf & ex.Message, 16)
+            MsgBox("Can't save feeds to " & strPath & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         Finally
             Common.boolSaveDataBusy = False
         End Try
@@ -145,7 +145,7 @@ Public Class C_FeedEdit
             Next
             bResult = True
         Catch ex As Exception
-            MsgBox("Can't load feeds from " & strPath & vbCrLf & ex.Message, 16)
+            MsgBox("Can't load feeds from " & strPath & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
         Return bResult
     End Function

@@ -752,7 +752,7 @@ Public Class C_GetFeedData
     End Sub
     Public Function F_GetUpdateInterval() As Integer
         ' The default comes from the registry option CheckPeriod, or 60 when it is not set.
-        If m_nUpdateInterval = -100 Then Return C_RegistryEdit1.getIntOption("CheckPeriod", 60) Else Return m_nUpdateInterval
+        If m_nUpdateInterval = -100 Then Return C_RegistryEdit1.getIntOption("CheckPeriod", Form_Options.DEFAULT_CHECK_PERIOD) Else Return m_nUpdateInterval
     End Function
     Public Function F_GetUpdateIntervalValue() As Integer
         Return m_nUpdateInterval
@@ -762,7 +762,7 @@ Public Class C_GetFeedData
     End Sub
     Public Function F_GetStoragePeriod() As Integer
         ' The default comes from the registry option StoragePeriod, or 30 when it is not set.
-        If m_nStoragePeriod = -100 Then Return C_RegistryEdit1.getIntOption("StoragePeriod", 30) Else Return m_nStoragePeriod
+        If m_nStoragePeriod = -100 Then Return C_RegistryEdit1.getIntOption("StoragePeriod", Form_Options.DEFAULT_PERIOD) Else Return m_nStoragePeriod
     End Function
     Public Function F_GetStoragePeriodValue() As Integer
         Return m_nStoragePeriod

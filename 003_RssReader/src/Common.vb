@@ -160,7 +160,7 @@ Module Common
                 response = request.GetResponse
             Catch ex As System.Net.WebException
                 If ex.Response IsNot Nothing Then
-                    If CType(ex.Response, System.Net.HttpWebResponse).StatusCode = 401 Then
+                    If CType(ex.Response, System.Net.HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
                         'PB CREDENTIALS
                         request = F_GetWebRequest(strURL)
                         Dim frmHTTPAuthentication As New Form_HTTPAuthentication
@@ -186,7 +186,7 @@ Module Common
 
                                     response = request.GetResponse
                                 Catch exRetry As Exception
-                                    If TypeOf exRetry Is WebException AndAlso CType(exRetry, WebException).Response IsNot Nothing AndAlso CType(CType(exRetry, WebException).Response, System.Net.HttpWebResponse).StatusCode = 401 Then
+                                    If TypeOf exRetry Is WebException AndAlso CType(exRetry, WebException).Response IsNot Nothing AndAlso CType(CType(exRetry, WebException).Response, System.Net.HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized Then
                                         MsgBox("Authentication failed")
                                     End If
                                 End Try

@@ -278,11 +278,11 @@ Public Class Form_FeedProperties
 
         cmbShow.Items.Clear()
         ' The initial m_nShow of -1 selects "Default".
-        cmbShow.Items.Add(New UpdateItem("Default", -1))
-        cmbShow.Items.Add(New UpdateItem("Never", 0))
-        cmbShow.Items.Add(New UpdateItem("Always", 1))
-        cmbShow.Items.Add(New UpdateItem("System tray and minimized only", 2))
-        cmbShow.Items.Add(New UpdateItem("System tray only", 3))
+        cmbShow.Items.Add(New UpdateItem("Default", Form_Options.SHOW_HEADLINE_DEFAULT))
+        cmbShow.Items.Add(New UpdateItem("Never", Form_Options.SHOW_HEADLINE_NEVER))
+        cmbShow.Items.Add(New UpdateItem("Always", Form_Options.SHOW_HEADLINE_ALWAYS))
+        cmbShow.Items.Add(New UpdateItem("System tray and minimized only", Form_Options.SHOW_HEADLINE_TRAY_MINIMIZED))
+        cmbShow.Items.Add(New UpdateItem("System tray only", Form_Options.SHOW_HEADLINE_TRAY))
 
         For ii = 0 To cmbShow.Items.Count - 1
             If (m_nShow = CType(cmbShow.Items(ii), UpdateItem).m_nValue) Then cmbShow.SelectedIndex = ii

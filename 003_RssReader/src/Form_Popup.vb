@@ -61,7 +61,7 @@ Partial Public Class Form_Popup
 
         ' PopupPeriod is in seconds, default 60. A value of -1 keeps the popup open until the user
         ' closes it.
-        intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", 60)
+        intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", Form_Options.DEFAULT_POPUP_PERIOD)
 
         If (intSeconds = -1) Then
             Timer_PopupTime.Enabled = False
@@ -106,7 +106,7 @@ Partial Public Class Form_Popup
             boolPinned = True
             Timer_PopupTime.Enabled = False
             Label_PopupTimer.Visible = False
-            intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", 60)
+            intSeconds = C_RegistryEdit1.getIntOption("PopupPeriod", Form_Options.DEFAULT_POPUP_PERIOD)
         Else
             PictureBox_Pinn.Image = Image.FromFile(IO.Path.Combine(Form_Main.F_System_GetApplicationPath(False), "images", "unpinned.bmp"))
             boolPinned = False
