@@ -62,7 +62,7 @@ Public Class C_FeedEdit
     ''' The n-th top-level entry in order of title, so that the tree and the export, which walk
     ''' 0..Count-1, see the same order on every call.
     ''' </summary>
-    Public Function F_GetFeedAtPostion(ByVal nPosition As Int32) As C_GetFeedData
+    Public Function F_GetFeedAtPosition(ByVal nPosition As Int32) As C_GetFeedData
         Dim sldata As New SortedList
         For Each data As C_GetFeedData In Values
             Dim strKey As String = data.m_strTitle

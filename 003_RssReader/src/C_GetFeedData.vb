@@ -391,7 +391,7 @@ Public Class C_GetFeedData
             End If
         Next
     End Sub
-    Public Sub S_ChangeHeadlineImpotance(ByVal strTitle As String, ByVal nImportance As Integer)
+    Public Sub S_ChangeHeadlineImportance(ByVal strTitle As String, ByVal nImportance As Integer)
         Dim ni As Integer
         For ni = 0 To Me.Count - 1
             Dim Headline As C_Headline = Me.F_GetHeadlineAt(ni)

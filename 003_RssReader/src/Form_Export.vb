@@ -22,7 +22,7 @@ Public Class Form_Export
         Button_Export.Enabled = False
         strGroup = ""
         For intCount = 0 To Common.C_FeedEdit1.Count - 1
-            S_Feeds_LoadFeeds(Common.C_FeedEdit1.F_GetFeedAtPostion(intCount))
+            S_Feeds_LoadFeeds(Common.C_FeedEdit1.F_GetFeedAtPosition(intCount))
         Next
         ' Counts listed feeds only, not groups.
         Label_FeedsFound.Text = CType(ListView_Feeds.Items.Count, String)

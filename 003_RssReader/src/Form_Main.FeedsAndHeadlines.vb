@@ -308,7 +308,7 @@ Partial Public Class Form_Main
         boolFeedExist = False
 
         For intFeed = 0 To Common.C_FeedEdit1.Count - 1
-            S_Feeds_LoadFeeds(Common.C_FeedEdit1.F_GetFeedAtPostion(intFeed), treeMyFeeds)
+            S_Feeds_LoadFeeds(Common.C_FeedEdit1.F_GetFeedAtPosition(intFeed), treeMyFeeds)
         Next
 
         TreeView_Feeds.Nodes.Add(treeMyFeeds)

@@ -35,17 +35,17 @@ Partial Public Class Form_Main
     ''' False skips the "CheckVersion" option.
     ''' </summary>
     Private Shared Function F_System_CheckForUpgrade(ByRef strLink As String, Optional ByVal bCheckRegistry As Boolean = True) As String
-        Dim bChceckVer As Boolean, bConnected As Boolean
+        Dim bCheckVersion As Boolean, bConnected As Boolean
         F_System_CheckForUpgrade = "" : strLink = ""
 
         Try
             If bCheckRegistry = False Then
-                bChceckVer = True
+                bCheckVersion = True
             Else
-                bChceckVer = Common.C_RegistryEdit1.getBooleanOption("CheckVersion", True)
+                bCheckVersion = Common.C_RegistryEdit1.getBooleanOption("CheckVersion", True)
             End If
 
-            If bChceckVer = True Then
+            If bCheckVersion = True Then
                 Dim xmldoc As Xml.XmlDocument
                 Dim strUser As String = "", strError As String = "", strPassword As String = ""
 
