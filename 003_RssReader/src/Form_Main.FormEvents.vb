@@ -270,8 +270,8 @@ Partial Public Class Form_Main
                 Dim strLink As String
                 If ListView_Headlines.SelectedItems IsNot Nothing Then
                     If ListView_Headlines.SelectedItems.Count > 0 Then
-                        ' Column 7 holds the headline link, used as the key to find the headline
-                        ' in the selected feed.
+                        ' Column HEADLINE_MD5_SUBITEM holds the headline's key, used to find the
+                        ' headline in the selected feed.
                         strLink = ListView_Headlines.SelectedItems(0).SubItems(HEADLINE_MD5_SUBITEM).Text
                     End If
                 End If
@@ -301,8 +301,7 @@ Partial Public Class Form_Main
             End If
         Catch ex As Exception
 
-            ' Style 16 shows the critical icon; the message includes the view number reached when
-            ' the error occurred.
+            ' The message includes the view number reached when the error occurred.
             MsgBox("Error: " & intHeadlineToView & " when pressing toolbar button " & e.Button.Tag & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -452,8 +451,7 @@ Partial Public Class Form_Main
             End If
 
         Catch ex As Exception
-            ' Style 16 shows the critical icon; any registry failure stops the remaining defaults
-            ' from being written.
+            ' Any registry failure stops the remaining defaults from being written.
             MsgBox("Error init registry " & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub

@@ -175,7 +175,7 @@ Partial Public Class Form_Main
                 If Not form.TreeView_Feeds.SelectedNode Is Nothing Then
                     If Feed.F_GetFeedURL Is form.TreeView_Feeds.SelectedNode.Tag Then
                         Dim strhl As String = "", strLink As String = ""
-                        ' Column 7 holds the headline link. It is read before the reload so the
+                        ' Column HEADLINE_MD5_SUBITEM holds the headline's key. It is read before the reload so the
                         ' same headline can be selected again afterwards.
                         If form.ListView_Headlines.SelectedItems.Count <> 0 Then
                             strLink = form.ListView_Headlines.SelectedItems(0).SubItems(HEADLINE_MD5_SUBITEM).Text
